@@ -1,0 +1,211 @@
+Public Class ListnateStromyTests
+    Implements IDisposable
+
+    ReadOnly Okno As New Listnate_stromy.Listnate_stromy_bobr()
+
+    Sub New()
+        Okno.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Okno.Dispose()
+    End Sub
+
+    ''' <summary>Chooses species, age, stock, KB grade, its first deduction and the origin.</summary>
+    Private Sub Cena_pred_poskozenim(drevina As Integer, vek As Integer, sazenice As Integer, kb As Integer, puvod As Integer)
+        Okno.Drevina_volba.SelectedIndex = drevina
+        Okno.Vek_dreviny_volba.SelectedIndex = vek
+        Okno.Sazenice_volba.SelectedIndex = sazenice
+        Okno.Stupen_KB_volba.SelectedIndex = kb
+        Okno.Srazka_KB_volba.SelectedIndex = 0
+        Okno.Puvod_dreviny_volba.SelectedIndex = puvod
+    End Sub
+
+    ''' <summary>Dub letní, age 7, stock B (920 Kč), KB 3 with 30 %, spontaneous, damage 3 with
+    ''' 40 %, real regeneration 50 %.</summary>
+    Private Sub Cely_vypocet()
+        Cena_pred_poskozenim(0, 2, 1, 2, 0)
+        Okno.Klasifikace_poskozeni_volba.SelectedIndex = 2
+        Okno.Srazka_poskozeni_volba.SelectedIndex = 1
+        Okno.MR_realna_volba.SelectedIndex = 2
+    End Sub
+
+    <Fact>
+    Sub Start_lists_the_species()
+        Assert.Equal(24, Okno.Drevina_volba.Items.Count)
+        Assert.Equal("Dub letní (Quercus robur)", Okno.Drevina_volba.Items(0))
+    End Sub
+
+    <Fact>
+    Sub Valuation_runs_the_whole_chain()
+        Using d As New Dialogy()
+            Okno.Drevina_volba.SelectedIndex = 0
+            Okno.Vek_dreviny_volba.SelectedIndex = 2
+            Okno.Sazenice_volba.SelectedIndex = 1
+            Assert.Equal("920", Okno.Zakladni_cena.Text)
+            Assert.Equal("střední", Okno.MR_druhu.Text)
+            Okno.Stupen_KB_volba.SelectedIndex = 2
+            Assert.Equal({30, 40, 50}, Okno.Srazka_KB_volba.Items.Cast(Of Integer))
+            Okno.Srazka_KB_volba.SelectedIndex = 0
+            Okno.Puvod_dreviny_volba.SelectedIndex = 0
+            Assert.Equal("129", Okno.Aktualni_cena_pred_poskozenim.Text)
+            Okno.Klasifikace_poskozeni_volba.SelectedIndex = 2
+            Okno.Srazka_poskozeni_volba.SelectedIndex = 1
+            Assert.Equal("52", Okno.Zakladni_cena_poskozeni.Text)
+            Assert.Equal({30, 40, 50}, Okno.MR_realna_volba.Items.Cast(Of Integer))
+            Okno.MR_realna_volba.SelectedIndex = 2
+            Assert.Equal("26", Okno.Vysledna_cena_poskozeni.Text)
+            Assert.Equal("103", Okno.Aktualni_cena_po_poskozeni.Text)
+            Assert.Empty(d.Zpravy)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Protocol_holds_every_value_and_cancel_says_so()
+        Cely_vypocet()
+        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".html")
+        Using d As New Dialogy(soubor, "Cancel")
+            Okno.Ulozeni_protokolu.PerformClick()
+            Okno.Ulozeni_protokolu.PerformClick()
+            Assert.Equal({"Protokol nebyl uložen!"}, d.Zpravy)
+        End Using
+        Dim html As String = File.ReadAllText(soubor, System.Text.Encoding.Default)
+        File.Delete(soubor)
+        For Each radek In {"Dřevina: <strong>Dub letní  <i>(Quercus robur)</i>", "Věk / věková kategorie: <strong>7<",
+                           "Sazenice: <strong>B<", "(Kč): <strong>920<", "(KB): <strong>3 - průměrná<", "KB (%): <strong>30<",
+                           "dřeviny: <strong>spontánní<", "deflace: <strong>1<", "před poškozením (Kč): <strong>129<",
+                           "poškození: <strong>3 - středně těžké<", "poškození (%): <strong>40<", "Primární cena poškození (Kč): <strong>52<",
+                           "genetická: <strong>střední<", "reálná (%): <strong>50<", "Výsledná cena poškození (Kč): <strong>26<",
+                           "po poškození (Kč): <strong>103<"}
+            Assert.Contains(radek, html)
+        Next
+    End Sub
+
+    <Fact>
+    Sub Table_inserts_deletes_and_saves_rows()
+        Using d As New Dialogy("Cancel")
+            Okno.Vymazani_tabulka.PerformClick()
+            Okno.Ulozeni_tabulka.PerformClick()
+            Cely_vypocet()
+            Okno.Vlozeni_tabulka.PerformClick()
+            Okno.Vlozeni_tabulka.PerformClick()
+            Okno.Vymazani_tabulka.PerformClick()
+            Okno.Ulozeni_tabulka.PerformClick()
+            Assert.Equal({"V tabulce není žádný vložený řádek!", "V tabulce není žádný záznam, není co ukládat!",
+                          "Nebyl vybrán žádný řádek (klikněte prosím do řádku, který chcete smazat).", "Tabulka nebyla uložena!"}, d.Zpravy)
+        End Using
+        Dim radek As String = "Dub letní (Quercus robur);7;B;920;3 - průměrná;30;spontánní;1;129;3 - středně těžké;40;52;střední;50;26;103;"
+        Assert.Equal(radek, String.Join(";", Okno.Vystup_tabulka.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text)) & ";")
+        Okno.Vystup_tabulka.Items(1).Selected = True
+        Okno.Vymazani_tabulka.PerformClick()
+        Assert.Equal(1, Okno.Vystup_tabulka.Items.Count)
+        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".csv")
+        Using d As New Dialogy(soubor)
+            Okno.Ulozeni_tabulka.PerformClick()
+            Assert.Empty(d.Zpravy)
+        End Using
+        Dim radky() As String = File.ReadAllLines(soubor, System.Text.Encoding.Default)
+        File.Delete(soubor)
+        Assert.Equal(2, radky.Length)
+        Assert.StartsWith("Dřevina;Věk / Věková kategorie;Sazenice;", radky(0))
+        Assert.EndsWith(";Aktuální cena dřeviny po poškození (Kč);", radky(0))
+        Assert.Equal(radek, radky(1))
+    End Sub
+
+    <Fact>
+    Sub Help_shows_the_stock_tooltip_on_hover()
+        Testy.Najet_mysi(Okno.Help_Label)
+        Assert.StartsWith("A - špičák nebo odrostek", Okno.Help_ToolTip.GetToolTip(Okno.Help_Label))
+        Assert.Contains("A-zb, B-zb - sazenice se zemním balem", Okno.Help_ToolTip.GetToolTip(Okno.Help_Label))
+    End Sub
+
+    <Fact>
+    Sub Planted_keeps_the_price_and_spontaneous_is_scaled_by_the_grade()
+        Using d As New Dialogy()
+            Okno.Drevina_volba.SelectedIndex = 0
+            Okno.Vek_dreviny_volba.SelectedIndex = 2
+            Okno.Sazenice_volba.SelectedIndex = 1
+            For Each stupen In {(0, "920", "460"), (1, "828", "248"), (2, "644", "129"), (3, "368", "37"), (4, "92", "2")}
+                Okno.Stupen_KB_volba.SelectedIndex = stupen.Item1
+                Okno.Srazka_KB_volba.SelectedIndex = 0
+                Okno.Puvod_dreviny_volba.SelectedIndex = 1
+                Assert.Equal(stupen.Item2, Okno.Aktualni_cena_pred_poskozenim.Text)
+                Okno.Puvod_dreviny_volba.SelectedIndex = 0
+                Assert.Equal(stupen.Item3, Okno.Aktualni_cena_pred_poskozenim.Text)
+            Next
+            Assert.Empty(d.Zpravy)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Damage_classes_4_and_5_are_total_damage()
+        Cena_pred_poskozenim(0, 2, 1, 0, 1)
+        For Each trida In {3, 4}
+            Using d As New Dialogy()
+                Okno.Klasifikace_poskozeni_volba.SelectedIndex = trida
+                Assert.Equal({"Jde o totální poškození, jehož výše se rovná aktuální ceně dřeviny před poškozením!"}, d.Zpravy)
+            End Using
+            Assert.Equal("100", Okno.Srazka_poskozeni_volba.Text)
+            Assert.Empty(Okno.Srazka_poskozeni_volba.Items)
+            Assert.Equal("920", Okno.Zakladni_cena_poskozeni.Text)
+            Assert.Equal("920", Okno.Vysledna_cena_poskozeni.Text)
+            Assert.Equal("0", Okno.Aktualni_cena_po_poskozeni.Text)
+        Next
+    End Sub
+
+    <Fact>
+    Sub Zero_damage_deduction_leaves_the_price()
+        Cena_pred_poskozenim(0, 2, 1, 0, 1)
+        Okno.Klasifikace_poskozeni_volba.SelectedIndex = 0
+        Assert.Equal({0, 5}, Okno.Srazka_poskozeni_volba.Items.Cast(Of Integer))
+        Using d As New Dialogy()
+            Okno.Srazka_poskozeni_volba.SelectedIndex = 0
+            Assert.Single(d.Zpravy)
+            Assert.StartsWith("Srážka dle poškození byla určena ve výši 0%", d.Zpravy(0))
+        End Using
+        Assert.Equal("0", Okno.Vysledna_cena_poskozeni.Text)
+        Assert.Equal("920", Okno.Aktualni_cena_po_poskozeni.Text)
+        Assert.Empty(Okno.MR_realna_volba.Items)
+    End Sub
+
+    <Fact>
+    Sub Groups_up_to_9_offer_12_ages_and_higher_groups_14()
+        Okno.Drevina_volba.SelectedIndex = 12
+        Assert.Equal(12, Okno.Vek_dreviny_volba.Items.Count)
+        Assert.Equal("61-80", Okno.Vek_dreviny_volba.Items(11))
+        Okno.Drevina_volba.SelectedIndex = 13
+        Assert.Equal(14, Okno.Vek_dreviny_volba.Items.Count)
+        Okno.Vek_dreviny_volba.SelectedIndex = 13
+        Okno.Sazenice_volba.SelectedIndex = 0
+        Assert.Equal(14550, CInt(Okno.Zakladni_cena.Text))
+    End Sub
+
+    <Fact>
+    Sub Groups_8_and_19_override_the_regeneration_class_by_variant()
+        For Each drevina In {(10, "nízká"), (11, "střední"), (22, "vysoká"), (23, "nízká")}
+            Okno.Drevina_volba.SelectedIndex = drevina.Item1
+            Okno.Vek_dreviny_volba.SelectedIndex = 0
+            Assert.Equal(drevina.Item2, Okno.MR_druhu.Text)
+        Next
+        Okno.Sazenice_volba.SelectedIndex = 0
+        Okno.Stupen_KB_volba.SelectedIndex = 0
+        Okno.Srazka_KB_volba.SelectedIndex = 0
+        Okno.Puvod_dreviny_volba.SelectedIndex = 1
+        Okno.Klasifikace_poskozeni_volba.SelectedIndex = 1
+        Okno.Srazka_poskozeni_volba.SelectedIndex = 0
+        Assert.Equal({0, 10, 20}, Okno.MR_realna_volba.Items.Cast(Of Integer))
+    End Sub
+
+    <Fact>
+    Sub Origin_before_a_KB_deduction_shows_the_error_and_computes_nothing()
+        Okno.Drevina_volba.SelectedIndex = 0
+        Okno.Vek_dreviny_volba.SelectedIndex = 2
+        Okno.Sazenice_volba.SelectedIndex = 1
+        Okno.Stupen_KB_volba.SelectedIndex = 2
+        Using d As New Dialogy()
+            Okno.Puvod_dreviny_volba.SelectedIndex = 1
+            Assert.Equal({"Nelze vybírat, když nejsou definované hodnoty před touto volbou!"}, d.Zpravy)
+        End Using
+        Assert.Equal("0", Okno.Aktualni_cena_pred_poskozenim.Text)
+    End Sub
+End Class
