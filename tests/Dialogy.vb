@@ -67,6 +67,10 @@ Public Class Dialogy
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Casovac.Dispose()
+        ' A dialog left open by a failed test would hold up the tests after it.
+        For Each okno In Zodpovezene.ToArray()
+            okno.Close()
+        Next
     End Sub
 End Class
 
@@ -75,4 +79,16 @@ Public Module Testy
     Sub Najet_mysi(prvek As Control)
         GetType(Control).GetMethod("OnMouseHover", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(prvek, {EventArgs.Empty})
     End Sub
+
+    ''' <summary>
+    ''' Answers the question of the "koef. inflace" button once the helper program runs: leaves
+    ''' the coefficient on the clipboard as the helper does, in the current culture, and says Yes.
+    ''' </summary>
+    Function Koeficient_z_pomocnika(koeficient As Double) As Func(Of String)
+        Return Function()
+                   Assert.Contains(Directory.GetDirectories("/proc"), Function(proces) File.Exists(proces & "/cmdline") AndAlso File.ReadAllText(proces & "/cmdline").Contains("Koeficient inflace.exe"))
+                   Clipboard.SetText(koeficient.ToString())
+                   Return "Yes"
+               End Function
+    End Function
 End Module

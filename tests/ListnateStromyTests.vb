@@ -113,6 +113,28 @@ Public Class ListnateStromyTests
     End Sub
 
     <Fact>
+    Sub Inflation_coefficient_from_the_helper_scales_the_price_and_is_recorded()
+        Cena_pred_poskozenim(0, 2, 1, 0, 1)
+        Using d As New Dialogy(Testy.Koeficient_z_pomocnika(1.5), "No")
+            Okno.Koef_vypocet.PerformClick()
+            Assert.Equal("1,380", Okno.Aktualni_cena_pred_poskozenim.Text)
+            Okno.Koef_vypocet.PerformClick()
+            Assert.Equal({"Máte vypočtený koeficient a chcete 'Aktuální cenu' opravit tímto koeficientem?", "Cena byla upravena koeficientem: 1.5",
+                          "Máte vypočtený koeficient a chcete 'Aktuální cenu' opravit tímto koeficientem?", "Cena nebyla upravena!"}, d.Zpravy)
+        End Using
+        Assert.Equal("1,380", Okno.Aktualni_cena_pred_poskozenim.Text)
+        Okno.Vlozeni_tabulka.PerformClick()
+        Assert.Equal("1.5", Okno.Vystup_tabulka.Items(0).SubItems(7).Text)
+        Assert.Equal("1380", Okno.Vystup_tabulka.Items(0).SubItems(8).Text)
+        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".html")
+        Using d As New Dialogy(soubor)
+            Okno.Ulozeni_protokolu.PerformClick()
+        End Using
+        Assert.Contains("Koeficient inflace/deflace: <strong>1.5<", File.ReadAllText(soubor, System.Text.Encoding.Default))
+        File.Delete(soubor)
+    End Sub
+
+    <Fact>
     Sub Help_shows_the_stock_tooltip_on_hover()
         Testy.Najet_mysi(Okno.Help_Label)
         Assert.StartsWith("A - špičák nebo odrostek", Okno.Help_ToolTip.GetToolTip(Okno.Help_Label))
