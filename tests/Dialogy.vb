@@ -45,8 +45,8 @@ Public Class Dialogy
         Next
     End Sub
 
-    Private Sub Skryto(okno As Form, e As EventArgs)
-        RemoveHandler okno.VisibleChanged, AddressOf Skryto
+    Private Sub Skryto(okno As Object, e As EventArgs)
+        RemoveHandler DirectCast(okno, Form).VisibleChanged, AddressOf Skryto
         Zodpovezene.Remove(okno)
     End Sub
 
@@ -80,15 +80,66 @@ Public Module Testy
         GetType(Control).GetMethod("OnMouseHover", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(prvek, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Clicks the button of that name on a form.</summary>
+    Sub Klikni(okno As Form, tlacitko As String)
+        DirectCast(okno.Controls.Find(tlacitko, True).Single(), Button).PerformClick()
+    End Sub
+
     ''' <summary>
-    ''' Answers the question of the "koef. inflace" button once the helper program runs: leaves
-    ''' the coefficient on the clipboard as the helper does, in the current culture, and says Yes.
+    ''' Saves the protocol of a form, checks that a second, cancelled save says so, and returns the
+    ''' saved HTML.
     ''' </summary>
-    Function Koeficient_z_pomocnika(koeficient As Double) As Func(Of String)
-        Return Function()
-                   Assert.Contains(Directory.GetDirectories("/proc"), Function(proces) File.Exists(proces & "/cmdline") AndAlso File.ReadAllText(proces & "/cmdline").Contains("Koeficient inflace.exe"))
-                   Clipboard.SetText(koeficient.ToString())
-                   Return "Yes"
-               End Function
+    Function Protokol(okno As Form) As String
+        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".html")
+        Using d As New Dialogy(soubor, "Cancel")
+            Klikni(okno, "Ulozeni_protokolu")
+            Klikni(okno, "Ulozeni_protokolu")
+            Assert.Equal({"Protokol nebyl uložen!"}, d.Zpravy)
+        End Using
+        Protokol = File.ReadAllText(soubor, System.Text.Encoding.Default)
+        File.Delete(soubor)
+    End Function
+
+    ''' <summary>
+    ''' Works the table of a form whose valuation is done: both buttons while the table is empty,
+    ''' two rows inserted, a delete with no row selected, a cancelled save, the second row deleted
+    ''' and a save. Checks the messages and returns the saved lines.
+    ''' </summary>
+    Function Tabulka(okno As Form) As String()
+        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".csv")
+        Using d As New Dialogy("Cancel", soubor)
+            For Each tlacitko In {"Vymazani_tabulka", "Ulozeni_tabulka", "Vlozeni_tabulka", "Vlozeni_tabulka", "Vymazani_tabulka", "Ulozeni_tabulka"}
+                Klikni(okno, tlacitko)
+            Next
+            DirectCast(okno.Controls.Find("Vystup_tabulka", True).Single(), ListView).Items(1).Selected = True
+            Klikni(okno, "Vymazani_tabulka")
+            Klikni(okno, "Ulozeni_tabulka")
+            Assert.Equal({"V tabulce není žádný vložený řádek!", "V tabulce není žádný záznam, není co ukládat!",
+                          "Nebyl vybrán žádný řádek (klikněte prosím do řádku, který chcete smazat).", "Tabulka nebyla uložena!"}, d.Zpravy)
+        End Using
+        Tabulka = File.ReadAllLines(soubor, System.Text.Encoding.Default)
+        File.Delete(soubor)
+    End Function
+
+    ''' <summary>
+    ''' Clicks "koef. inflace" twice. The first question is answered once the helper program runs:
+    ''' the coefficient is left on the clipboard as the helper does, in the current culture, and the
+    ''' answer is Yes. The second is answered No. Checks the messages, then inserts a table row and
+    ''' returns its values.
+    ''' </summary>
+    Function Koeficient(okno As Form, koeficient_pomocnika As Double) As String()
+        Dim otazka As String = "Máte vypočtený koeficient a chcete 'Aktuální cenu' opravit tímto koeficientem?"
+        Dim pomocnik As Func(Of String) = Function()
+                                              Assert.Contains(Directory.GetDirectories("/proc"), Function(proces) File.Exists(proces & "/cmdline") AndAlso File.ReadAllText(proces & "/cmdline").Contains("Koeficient inflace.exe"))
+                                              Clipboard.SetText(koeficient_pomocnika.ToString())
+                                              Return "Yes"
+                                          End Function
+        Using d As New Dialogy(pomocnik, "No")
+            Klikni(okno, "Koef_vypocet")
+            Klikni(okno, "Koef_vypocet")
+            Assert.Equal({otazka, "Cena byla upravena koeficientem: " & koeficient_pomocnika, otazka, "Cena nebyla upravena!"}, d.Zpravy)
+        End Using
+        Klikni(okno, "Vlozeni_tabulka")
+        Return DirectCast(okno.Controls.Find("Vystup_tabulka", True).Single(), ListView).Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()
     End Function
 End Module

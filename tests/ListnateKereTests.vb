@@ -100,15 +100,10 @@ Public Class ListnateKereTests
 
     <Fact>
     Sub Protocol_holds_every_value_and_cancel_says_so()
-        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".html")
-        Using d As New Dialogy(soubor, "Cancel")
+        Using d As New Dialogy()
             Cely_vypocet_porostu()
-            Okno.Ulozeni_protokolu.PerformClick()
-            Okno.Ulozeni_protokolu.PerformClick()
-            Assert.Equal("Protokol nebyl uložen!", d.Zpravy.Last())
         End Using
-        Dim html As String = File.ReadAllText(soubor, System.Text.Encoding.Default)
-        File.Delete(soubor)
+        Dim html As String = Testy.Protokol(Okno)
         For Each radek In {"veškeré ceny jsou uvedeny v Kč za 1 m2 !!!", "Kategorie keřů: <strong>Keřový porost pomalu rostoucí<",
                            "kategorie: <strong>5+ (ceny jsou za 1 m2)<", "Sazenice: <strong>B<", "Výměra (m2): <strong>50<",
                            "porostu (Kč): <strong>5,500<", "(KB): <strong>1 - velmi vysoká<", "KB (%): <strong>0<", "porostu: <strong>spontánní<",
@@ -121,25 +116,11 @@ Public Class ListnateKereTests
 
     <Fact>
     Sub Table_inserts_deletes_and_saves_rows()
-        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".csv")
-        Using d As New Dialogy("Cancel", soubor)
-            Okno.Vymazani_tabulka.PerformClick()
-            Okno.Ulozeni_tabulka.PerformClick()
+        Using d As New Dialogy()
             Cely_vypocet_porostu()
-            Okno.Vlozeni_tabulka.PerformClick()
-            Okno.Vlozeni_tabulka.PerformClick()
-            Okno.Vymazani_tabulka.PerformClick()
-            Okno.Ulozeni_tabulka.PerformClick()
-            Okno.Vystup_tabulka.Items(1).Selected = True
-            Okno.Vymazani_tabulka.PerformClick()
-            Okno.Ulozeni_tabulka.PerformClick()
-            Assert.Equal({"V tabulce není žádný vložený řádek!", "V tabulce není žádný záznam, není co ukládat!",
-                          "Nebyl vybrán žádný řádek (klikněte prosím do řádku, který chcete smazat).", "Tabulka nebyla uložena!"}, d.Zpravy.Where(Function(z) Not z.StartsWith("Jelikož")))
         End Using
-        Dim radky() As String = File.ReadAllLines(soubor, System.Text.Encoding.Default)
-        File.Delete(soubor)
         Assert.Equal({"Kategorie keřů;Věk / Věková kategorie;Sazenice;Výměra (m2);Základní cena keře / porostu (Kč);Krajinářská bonita (KB);Srážka dle KB (%);Způsob vzniku keře / porostu;Koef. inflace;Aktuální cena před poškozením (Kč);Klasifikace poškození;Srážka dle poškození (%);Primární cena poškození (Kč);Míra regenerace genetická;Míra regenerace reálná (%);Výsledná cena poškození (Kč);Aktuální cena keře / porostu po poškození (Kč);",
-                      "Keřový porost pomalu rostoucí;5+ (ceny jsou za 1 m2);B;50;5500;1 - velmi vysoká;0;spontánní;1;2750;3 - středně těžké;30;825;vysoká;80;165;2585;"}, radky)
+                      "Keřový porost pomalu rostoucí;5+ (ceny jsou za 1 m2);B;50;5500;1 - velmi vysoká;0;spontánní;1;2750;3 - středně těžké;30;825;vysoká;80;165;2585;"}, Testy.Tabulka(Okno))
     End Sub
 
     <Fact>
@@ -151,20 +132,9 @@ Public Class ListnateKereTests
     <Fact>
     Sub Inflation_coefficient_from_the_helper_scales_the_price_and_is_recorded()
         Cena_kere()
-        Using d As New Dialogy(Testy.Koeficient_z_pomocnika(1.25), "No")
-            Okno.Koef_vypocet.PerformClick()
-            Okno.Koef_vypocet.PerformClick()
-            Assert.Equal({"Cena byla upravena koeficientem: 1.25", "Cena nebyla upravena!"}, {d.Zpravy(1), d.Zpravy(3)})
-        End Using
+        Assert.Equal({"1.25", "480"}, Testy.Koeficient(Okno, 1.25).Skip(8).Take(2))
         Assert.Equal("480", Okno.Aktualni_cena_pred_poskozenim.Text)
-        Okno.Vlozeni_tabulka.PerformClick()
-        Assert.Equal({"1.25", "480"}, {Okno.Vystup_tabulka.Items(0).SubItems(8).Text, Okno.Vystup_tabulka.Items(0).SubItems(9).Text})
-        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".html")
-        Using d As New Dialogy(soubor)
-            Okno.Ulozeni_protokolu.PerformClick()
-        End Using
-        Assert.Contains("Koeficient inflace/deflace: <strong>1.25<", File.ReadAllText(soubor, System.Text.Encoding.Default))
-        File.Delete(soubor)
+        Assert.Contains("Koeficient inflace/deflace: <strong>1.25<", Testy.Protokol(Okno))
     End Sub
 
     <Fact>

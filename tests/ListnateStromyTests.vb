@@ -63,14 +63,7 @@ Public Class ListnateStromyTests
     <Fact>
     Sub Protocol_holds_every_value_and_cancel_says_so()
         Cely_vypocet()
-        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".html")
-        Using d As New Dialogy(soubor, "Cancel")
-            Okno.Ulozeni_protokolu.PerformClick()
-            Okno.Ulozeni_protokolu.PerformClick()
-            Assert.Equal({"Protokol nebyl uložen!"}, d.Zpravy)
-        End Using
-        Dim html As String = File.ReadAllText(soubor, System.Text.Encoding.Default)
-        File.Delete(soubor)
+        Dim html As String = Testy.Protokol(Okno)
         For Each radek In {"Dřevina: <strong>Dub letní  <i>(Quercus robur)</i>", "Věk / věková kategorie: <strong>7<",
                            "Sazenice: <strong>B<", "(Kč): <strong>920<", "(KB): <strong>3 - průměrná<", "KB (%): <strong>30<",
                            "dřeviny: <strong>spontánní<", "deflace: <strong>1<", "před poškozením (Kč): <strong>129<",
@@ -83,55 +76,17 @@ Public Class ListnateStromyTests
 
     <Fact>
     Sub Table_inserts_deletes_and_saves_rows()
-        Using d As New Dialogy("Cancel")
-            Okno.Vymazani_tabulka.PerformClick()
-            Okno.Ulozeni_tabulka.PerformClick()
-            Cely_vypocet()
-            Okno.Vlozeni_tabulka.PerformClick()
-            Okno.Vlozeni_tabulka.PerformClick()
-            Okno.Vymazani_tabulka.PerformClick()
-            Okno.Ulozeni_tabulka.PerformClick()
-            Assert.Equal({"V tabulce není žádný vložený řádek!", "V tabulce není žádný záznam, není co ukládat!",
-                          "Nebyl vybrán žádný řádek (klikněte prosím do řádku, který chcete smazat).", "Tabulka nebyla uložena!"}, d.Zpravy)
-        End Using
-        Dim radek As String = "Dub letní (Quercus robur);7;B;920;3 - průměrná;30;spontánní;1;129;3 - středně těžké;40;52;střední;50;26;103;"
-        Assert.Equal(radek, String.Join(";", Okno.Vystup_tabulka.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text)) & ";")
-        Okno.Vystup_tabulka.Items(1).Selected = True
-        Okno.Vymazani_tabulka.PerformClick()
-        Assert.Equal(1, Okno.Vystup_tabulka.Items.Count)
-        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".csv")
-        Using d As New Dialogy(soubor)
-            Okno.Ulozeni_tabulka.PerformClick()
-            Assert.Empty(d.Zpravy)
-        End Using
-        Dim radky() As String = File.ReadAllLines(soubor, System.Text.Encoding.Default)
-        File.Delete(soubor)
-        Assert.Equal(2, radky.Length)
-        Assert.StartsWith("Dřevina;Věk / Věková kategorie;Sazenice;", radky(0))
-        Assert.EndsWith(";Aktuální cena dřeviny po poškození (Kč);", radky(0))
-        Assert.Equal(radek, radky(1))
+        Cely_vypocet()
+        Assert.Equal({"Dřevina;Věk / Věková kategorie;Sazenice;Základní cena dřeviny (Kč);Krajinářská bonita (KB);Srážka dle KB (%);Způsob vzniku dřeviny;Koef. inflace;Aktuální cena dřeviny před poškozením (Kč);Klasifikace poškození;Srážka dle poškození (%);Primární cena poškození (Kč);Míra regenerace genetická;Míra regenerace reálná (%);Výsledná cena poškození (Kč);Aktuální cena dřeviny po poškození (Kč);",
+                      "Dub letní (Quercus robur);7;B;920;3 - průměrná;30;spontánní;1;129;3 - středně těžké;40;52;střední;50;26;103;"}, Testy.Tabulka(Okno))
     End Sub
 
     <Fact>
     Sub Inflation_coefficient_from_the_helper_scales_the_price_and_is_recorded()
         Cena_pred_poskozenim(0, 2, 1, 0, 1)
-        Using d As New Dialogy(Testy.Koeficient_z_pomocnika(1.5), "No")
-            Okno.Koef_vypocet.PerformClick()
-            Assert.Equal("1,380", Okno.Aktualni_cena_pred_poskozenim.Text)
-            Okno.Koef_vypocet.PerformClick()
-            Assert.Equal({"Máte vypočtený koeficient a chcete 'Aktuální cenu' opravit tímto koeficientem?", "Cena byla upravena koeficientem: 1.5",
-                          "Máte vypočtený koeficient a chcete 'Aktuální cenu' opravit tímto koeficientem?", "Cena nebyla upravena!"}, d.Zpravy)
-        End Using
+        Assert.Equal({"1.5", "1380"}, Testy.Koeficient(Okno, 1.5).Skip(7).Take(2))
         Assert.Equal("1,380", Okno.Aktualni_cena_pred_poskozenim.Text)
-        Okno.Vlozeni_tabulka.PerformClick()
-        Assert.Equal("1.5", Okno.Vystup_tabulka.Items(0).SubItems(7).Text)
-        Assert.Equal("1380", Okno.Vystup_tabulka.Items(0).SubItems(8).Text)
-        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".html")
-        Using d As New Dialogy(soubor)
-            Okno.Ulozeni_protokolu.PerformClick()
-        End Using
-        Assert.Contains("Koeficient inflace/deflace: <strong>1.5<", File.ReadAllText(soubor, System.Text.Encoding.Default))
-        File.Delete(soubor)
+        Assert.Contains("Koeficient inflace/deflace: <strong>1.5<", Testy.Protokol(Okno))
     End Sub
 
     <Fact>

@@ -64,14 +64,7 @@ Public Class OvocneStromyKereTests
     <Fact>
     Sub Protocol_holds_every_value_and_cancel_says_so()
         Cely_vypocet()
-        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".html")
-        Using d As New Dialogy(soubor, "Cancel")
-            Okno.Ulozeni_protokolu.PerformClick()
-            Okno.Ulozeni_protokolu.PerformClick()
-            Assert.Equal({"Protokol nebyl uložen!"}, d.Zpravy)
-        End Using
-        Dim html As String = File.ReadAllText(soubor, System.Text.Encoding.Default)
-        File.Delete(soubor)
+        Dim html As String = Testy.Protokol(Okno)
         For Each radek In {"Dřevina: <strong>Jabloň  <i>(Malus domestica)</i>", "kategorie: <strong>7<", "Sazenice / tvar: <strong>PK<",
                            "Výměra (m2): <strong>0<", "porostu (Kč): <strong>1,560<", "(KB): <strong>3 - průměrná<", "KB (%): <strong>30<",
                            "porostu: <strong>výsadba<", "deflace: <strong>1<", "před poškozením (Kč): <strong>1,092<",
@@ -84,25 +77,9 @@ Public Class OvocneStromyKereTests
 
     <Fact>
     Sub Table_inserts_deletes_and_saves_rows()
-        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".csv")
-        Using d As New Dialogy("Cancel", soubor)
-            Okno.Vymazani_tabulka.PerformClick()
-            Okno.Ulozeni_tabulka.PerformClick()
-            Cely_vypocet()
-            Okno.Vlozeni_tabulka.PerformClick()
-            Okno.Vlozeni_tabulka.PerformClick()
-            Okno.Vymazani_tabulka.PerformClick()
-            Okno.Ulozeni_tabulka.PerformClick()
-            Okno.Vystup_tabulka.Items(1).Selected = True
-            Okno.Vymazani_tabulka.PerformClick()
-            Okno.Ulozeni_tabulka.PerformClick()
-            Assert.Equal({"V tabulce není žádný vložený řádek!", "V tabulce není žádný záznam, není co ukládat!",
-                          "Nebyl vybrán žádný řádek (klikněte prosím do řádku, který chcete smazat).", "Tabulka nebyla uložena!"}, d.Zpravy)
-        End Using
-        Dim radky() As String = File.ReadAllLines(soubor, System.Text.Encoding.Default)
-        File.Delete(soubor)
+        Cely_vypocet()
         Assert.Equal({"Dřevina;Věk / Věková kategorie;Sazenice / tvar;Výměra (m2);Základní cena dřeviny / porostu (Kč);Krajinářská bonita (KB);Srážka dle KB (%);Způsob vzniku dřeviny / porostu;Koef. inflace;Aktuální cena před poškozením (Kč);Klasifikace poškození;Srážka dle poškození (%);Primární cena poškození (Kč);Míra regenerace genetická;Míra regenerace reálná (%);Výsledná cena poškození (Kč);Aktuální cena dřeviny / porostu po poškození (Kč);",
-                      "Jabloň (Malus domestica);7;PK;0;1560;3 - průměrná;30;výsadba;1;1092;3 - středně těžké;40;437;střední;30;306;786;"}, radky)
+                      "Jabloň (Malus domestica);7;PK;0;1560;3 - průměrná;30;výsadba;1;1092;3 - středně těžké;40;437;střední;30;306;786;"}, Testy.Tabulka(Okno))
     End Sub
 
     <Fact>
@@ -121,20 +98,9 @@ Public Class OvocneStromyKereTests
     Sub Inflation_coefficient_from_the_helper_scales_the_price_and_is_recorded()
         Cena(0, 0, 3)
         Cena_pred_poskozenim(2, 0, 1)
-        Using d As New Dialogy(Testy.Koeficient_z_pomocnika(0.5), "No")
-            Okno.Koef_vypocet.PerformClick()
-            Okno.Koef_vypocet.PerformClick()
-            Assert.Equal({"Cena byla upravena koeficientem: 0.5", "Cena nebyla upravena!"}, {d.Zpravy(1), d.Zpravy(3)})
-        End Using
+        Assert.Equal({"0.5", "546"}, Testy.Koeficient(Okno, 0.5).Skip(8).Take(2))
         Assert.Equal("546", Okno.Aktualni_cena_pred_poskozenim.Text)
-        Okno.Vlozeni_tabulka.PerformClick()
-        Assert.Equal({"0.5", "546"}, {Okno.Vystup_tabulka.Items(0).SubItems(8).Text, Okno.Vystup_tabulka.Items(0).SubItems(9).Text})
-        Dim soubor As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".html")
-        Using d As New Dialogy(soubor)
-            Okno.Ulozeni_protokolu.PerformClick()
-        End Using
-        Assert.Contains("Koeficient inflace/deflace: <strong>0.5<", File.ReadAllText(soubor, System.Text.Encoding.Default))
-        File.Delete(soubor)
+        Assert.Contains("Koeficient inflace/deflace: <strong>0.5<", Testy.Protokol(Okno))
     End Sub
 
     <Fact>
