@@ -11,11 +11,15 @@ Public Class ListnateKereTests
         Okno.Dispose()
     End Sub
 
+    Private Sub Cena(drevina As Integer, vek As Integer, sazenice As Integer)
+        Okno.Drevina_volba.SelectedIndex = drevina
+        Okno.Vek_dreviny_volba.SelectedIndex = vek
+        Okno.Sazenice_volba.SelectedIndex = sazenice
+    End Sub
+
     ''' <summary>Keře středně rychle rostoucí, 5(6), seedling B (480 Kč), KB 2 with 20 %, planted.</summary>
     Private Sub Cena_kere()
-        Okno.Drevina_volba.SelectedIndex = 1
-        Okno.Vek_dreviny_volba.SelectedIndex = 3
-        Okno.Sazenice_volba.SelectedIndex = 1
+        Cena(1, 3, 1)
         Okno.Stupen_KB_volba.SelectedIndex = 1
         Okno.Srazka_KB_volba.SelectedIndex = 1
         Okno.Puvod_dreviny_volba.SelectedIndex = 1
@@ -25,9 +29,7 @@ Public Class ListnateKereTests
     ''' spontaneous, damage 3 with 30 %, real regeneration 80 %.</summary>
     Private Sub Cely_vypocet_porostu()
         Okno.Porost.Checked = True
-        Okno.Drevina_volba.SelectedIndex = 0
-        Okno.Vek_dreviny_volba.SelectedIndex = 3
-        Okno.Sazenice_volba.SelectedIndex = 1
+        Cena(0, 3, 1)
         Okno.Vymera_hodnota.Text = "50"
         Okno.Stupen_KB_volba.SelectedIndex = 0
         Okno.Srazka_KB_volba.SelectedIndex = 0
@@ -40,9 +42,7 @@ Public Class ListnateKereTests
     <Fact>
     Sub Start_lists_single_shrubs_and_Porost_switches_to_stands_and_back()
         Assert.Equal({"Keře pomalu rostoucí", "Keře středně rychle rostoucí", "Keře rychle rostoucí", "Keře trnité"}, Okno.Drevina_volba.Items.Cast(Of String))
-        Okno.Drevina_volba.SelectedIndex = 1
-        Okno.Vek_dreviny_volba.SelectedIndex = 7
-        Okno.Sazenice_volba.SelectedIndex = 0
+        Cena(1, 7, 0)
         Okno.Porost.Checked = True
         Assert.Equal({"Keřový porost pomalu rostoucí", "Keřový porost středně rychle rostoucí", "Keřový porost rychle rostoucí"}, Okno.Drevina_volba.Items.Cast(Of String))
         For Each volba In {Okno.Drevina_volba, Okno.Vek_dreviny_volba, Okno.Sazenice_volba}
@@ -139,9 +139,7 @@ Public Class ListnateKereTests
 
     <Fact>
     Sub Planted_keeps_the_price_and_spontaneous_is_scaled_by_the_grade()
-        Okno.Drevina_volba.SelectedIndex = 1
-        Okno.Vek_dreviny_volba.SelectedIndex = 3
-        Okno.Sazenice_volba.SelectedIndex = 1
+        Cena(1, 3, 1)
         For Each stupen In {(0, "480", "240"), (1, "432", "130"), (2, "336", "67"), (3, "192", "19"), (4, "48", "1")}
             Okno.Stupen_KB_volba.SelectedIndex = stupen.Item1
             Okno.Srazka_KB_volba.SelectedIndex = 0
@@ -168,9 +166,7 @@ Public Class ListnateKereTests
 
     <Fact>
     Sub Origin_before_a_KB_deduction_shows_the_error_and_computes_nothing()
-        Okno.Drevina_volba.SelectedIndex = 1
-        Okno.Vek_dreviny_volba.SelectedIndex = 3
-        Okno.Sazenice_volba.SelectedIndex = 1
+        Cena(1, 3, 1)
         Okno.Stupen_KB_volba.SelectedIndex = 1
         Using d As New Dialogy()
             Okno.Puvod_dreviny_volba.SelectedIndex = 0

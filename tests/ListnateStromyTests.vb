@@ -11,11 +11,15 @@ Public Class ListnateStromyTests
         Okno.Dispose()
     End Sub
 
-    ''' <summary>Chooses species, age, stock, KB grade, its first deduction and the origin.</summary>
-    Private Sub Cena_pred_poskozenim(drevina As Integer, vek As Integer, sazenice As Integer, kb As Integer, puvod As Integer)
+    Private Sub Cena(drevina As Integer, vek As Integer, sazenice As Integer)
         Okno.Drevina_volba.SelectedIndex = drevina
         Okno.Vek_dreviny_volba.SelectedIndex = vek
         Okno.Sazenice_volba.SelectedIndex = sazenice
+    End Sub
+
+    ''' <summary>Chooses species, age, stock, KB grade, its first deduction and the origin.</summary>
+    Private Sub Cena_pred_poskozenim(drevina As Integer, vek As Integer, sazenice As Integer, kb As Integer, puvod As Integer)
+        Cena(drevina, vek, sazenice)
         Okno.Stupen_KB_volba.SelectedIndex = kb
         Okno.Srazka_KB_volba.SelectedIndex = 0
         Okno.Puvod_dreviny_volba.SelectedIndex = puvod
@@ -39,9 +43,7 @@ Public Class ListnateStromyTests
     <Fact>
     Sub Valuation_runs_the_whole_chain()
         Using d As New Dialogy()
-            Okno.Drevina_volba.SelectedIndex = 0
-            Okno.Vek_dreviny_volba.SelectedIndex = 2
-            Okno.Sazenice_volba.SelectedIndex = 1
+            Cena(0, 2, 1)
             Assert.Equal("920", Okno.Zakladni_cena.Text)
             Assert.Equal("střední", Okno.MR_druhu.Text)
             Okno.Stupen_KB_volba.SelectedIndex = 2
@@ -99,9 +101,7 @@ Public Class ListnateStromyTests
     <Fact>
     Sub Planted_keeps_the_price_and_spontaneous_is_scaled_by_the_grade()
         Using d As New Dialogy()
-            Okno.Drevina_volba.SelectedIndex = 0
-            Okno.Vek_dreviny_volba.SelectedIndex = 2
-            Okno.Sazenice_volba.SelectedIndex = 1
+            Cena(0, 2, 1)
             For Each stupen In {(0, "920", "460"), (1, "828", "248"), (2, "644", "129"), (3, "368", "37"), (4, "92", "2")}
                 Okno.Stupen_KB_volba.SelectedIndex = stupen.Item1
                 Okno.Srazka_KB_volba.SelectedIndex = 0
@@ -175,9 +175,7 @@ Public Class ListnateStromyTests
 
     <Fact>
     Sub Origin_before_a_KB_deduction_shows_the_error_and_computes_nothing()
-        Okno.Drevina_volba.SelectedIndex = 0
-        Okno.Vek_dreviny_volba.SelectedIndex = 2
-        Okno.Sazenice_volba.SelectedIndex = 1
+        Cena(0, 2, 1)
         Okno.Stupen_KB_volba.SelectedIndex = 2
         Using d As New Dialogy()
             Okno.Puvod_dreviny_volba.SelectedIndex = 1
