@@ -92,6 +92,8 @@ Public Class ListnateKereTests
             Assert.Equal("825", Okno.Zakladni_cena_poskozeni.Text)
             Assert.Equal("165", Okno.Vysledna_cena_poskozeni.Text)
             Assert.Equal("2,585", Okno.Aktualni_cena_po_poskozeni.Text)
+            Okno.Vymera_hodnota.Text = "60"
+            Assert.Equal("6,600", Okno.Zakladni_cena.Text)
             Okno.Vymera_hodnota.Text = "5O"
             Assert.Equal("Smíte zadávat pouze kladná celá čísla !", d.Zpravy.Last())
             Assert.Equal("0", Okno.Aktualni_cena_pred_poskozenim.Text)

@@ -101,6 +101,23 @@ Public Class OvocneStromyKereTests
         Assert.Equal({"0.5", "546"}, Testy.Koeficient(Okno, 0.5).Skip(8).Take(2))
         Assert.Equal("546", Okno.Aktualni_cena_pred_poskozenim.Text)
         Assert.Contains("Koeficient inflace/deflace: <strong>0.5<", Testy.Protokol(Okno))
+        ' The user closes the helper, and the clipboard holds no number when Yes is answered.
+        Dim zavreny_pomocnik As Func(Of String) = Function()
+                                                      For Each proces In Directory.GetDirectories("/proc").Where(Function(p) File.Exists(p & "/cmdline") AndAlso File.ReadAllText(p & "/cmdline").Contains("Koeficient inflace.exe"))
+                                                          Using pomocnik = Process.GetProcessById(CInt(Path.GetFileName(proces)))
+                                                              pomocnik.Kill()
+                                                              pomocnik.WaitForExit()
+                                                          End Using
+                                                      Next
+                                                      Clipboard.SetText("koeficient")
+                                                      Return "Yes"
+                                                  End Function
+        Using d As New Dialogy(zavreny_pomocnik)
+            Testy.Klikni(Okno, "Koef_vypocet")
+            Assert.Equal("Cena nebyla upravena!", d.Zpravy.Last())
+        End Using
+        Assert.Equal("546", Okno.Aktualni_cena_pred_poskozenim.Text)
+        Assert.Contains("Koeficient inflace/deflace: <strong>0.5<", Testy.Protokol(Okno))
     End Sub
 
     <Fact>
@@ -142,6 +159,8 @@ Public Class OvocneStromyKereTests
             Assert.Equal("2,200", Okno.Zakladni_cena.Text)
             Cena_pred_poskozenim(0, 0, 0)
             Assert.Equal("1,100", Okno.Aktualni_cena_pred_poskozenim.Text)
+            Okno.Vymera_hodnota.Text = "30"
+            Assert.Equal("3,300", Okno.Zakladni_cena.Text)
             Okno.Vymera_hodnota.Text = "dvacet"
             Assert.Equal("Smíte zadávat pouze kladná celá čísla !", d.Zpravy.Last())
             Assert.Equal("0", Okno.Aktualni_cena_pred_poskozenim.Text)

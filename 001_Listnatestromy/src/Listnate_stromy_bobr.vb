@@ -81,6 +81,12 @@ Public Class Listnate_stromy_bobr
         Sazenice_volba.Text = ""
 
         Zakladni_cena.Text = 0
+        akt_cena = 0
+        Stupen_KB_volba.Text = ""
+        Srazka_KB_volba.Items.Clear()
+        Srazka_KB_volba.Text = ""
+        Puvod_dreviny_volba.Text = ""
+        Aktualni_cena_pred_poskozenim.Text = 0
 
         Dim SoubPrvek() As String = New String() {}
         Dim Soubor2 As New StreamReader("PODRB_temp\LS\Tab1.csv")
@@ -211,6 +217,14 @@ Public Class Listnate_stromy_bobr
         Srazka_poskozeni_volba.Text = ""
 
         Zakladni_cena_poskozeni.Text = 0
+
+        MR_realna_volba.Items.Clear()
+        MR_realna_volba.Text = ""
+        Vysledna_cena_poskozeni.Text = 0
+        Aktualni_cena_po_poskozeni.Text = 0
+
+        ' The price is computed anew, without the coefficient.
+        koeficient = 1
 
         ' When no grade deduction is chosen, the CInt of its empty text throws, and the message
         ' below is shown instead.
@@ -377,13 +391,18 @@ Public Class Listnate_stromy_bobr
         Program = Process.Start("Koeficient inflace.exe")
 
         If MsgBox("Máte vypočtený koeficient a chcete 'Aktuální cenu' opravit tímto koeficientem?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-            If Double.TryParse(My.Computer.Clipboard.GetText, koeficient) Then
+            Dim novy_koeficient As Double
+
+            If Double.TryParse(My.Computer.Clipboard.GetText, novy_koeficient) Then
                 ' The factor applies to the value now shown, so applying it twice multiplies
                 ' twice. koeficient keeps only the last factor.
+                koeficient = novy_koeficient
                 Aktualni_cena_pred_poskozenim.Text = FormatNumber(Math.Round(CDbl(Aktualni_cena_pred_poskozenim.Text) * koeficient), 0, , , TriState.True)
-            End If
 
-            MsgBox("Cena byla upravena koeficientem: " & koeficient)
+                MsgBox("Cena byla upravena koeficientem: " & koeficient)
+            Else
+                MsgBox("Cena nebyla upravena!")
+            End If
 
         Else
             MsgBox("Cena nebyla upravena!")
@@ -411,7 +430,6 @@ Public Class Listnate_stromy_bobr
 
                 Zalohovaci_soubor1.WriteLine("<!DOCTYPE html PUBLIC ""-//W3C//DTD XHTML 1.1//EN"" ""http://www.w3.org/TR/xhtml11/DTD/xhtml11.dtd"">") 'typ doc
                 Zalohovaci_soubor1.WriteLine("<html xmlns=""http://www.w3.org/1999/xhtml"" >")
-                Zalohovaci_soubor1.WriteLine("<html>") 'html start 1
 
                 Zalohovaci_soubor1.WriteLine("  <head>") '2
                 Zalohovaci_soubor1.WriteLine("    <title> PROTOKOL O CENĚ POŠKOZENÍ STROMU </title>")
@@ -522,8 +540,10 @@ Public Class Listnate_stromy_bobr
             If SaveFileDialog_Tabulka.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
                 MsgBox("Tabulka nebyla uložena!")
             Else
+                Dim Zalohovaci_soubor2 As StreamWriter = Nothing
+
                 Try 'zapis do souboru
-                    Dim Zalohovaci_soubor2 = New StreamWriter(SaveFileDialog_Tabulka.FileName, False, System.Text.Encoding.Default)
+                    Zalohovaci_soubor2 = New StreamWriter(SaveFileDialog_Tabulka.FileName, False, System.Text.Encoding.Default)
 
                     ' Every field, including the last, is followed by ";", and the header row
                     ' comes first.
@@ -533,7 +553,7 @@ Public Class Listnate_stromy_bobr
 
                     Zalohovaci_soubor2.WriteLine()
 
-                    For j As Byte = 0 To CByte(Vystup_tabulka.Items.Count - 1)
+                    For j As Integer = 0 To Vystup_tabulka.Items.Count - 1
 
                         For k As Byte = 0 To CByte(Vystup_tabulka.Columns.Count - 1)
                             Zalohovaci_soubor2.Write(Vystup_tabulka.Items(j).SubItems(k).Text & ";")
@@ -545,6 +565,7 @@ Public Class Listnate_stromy_bobr
 
                     Zalohovaci_soubor2.Close()
                 Catch ex As Exception
+                    If Zalohovaci_soubor2 IsNot Nothing Then Zalohovaci_soubor2.Close()
                     MsgBox("Soubor již existuje a je otevřen nebo v tabulce chybí hodnota v některém slopuci, zvolte jiné jméno resp. otevřený soubor uzavřete nebo smažte řádek kde chybí hodnota v některém sloupci a zkuste ukládání znovu.")
                 End Try
 

@@ -4,7 +4,7 @@ Public Class Listnate_kere_bobr
     Dim cena_A, cena_B, akt_cena As Integer
     ''' <summary>
     ''' Stays 1 until the inflation program is used, then keeps the last value for every later
-    ''' protocol and table row.
+    ''' protocol and table row until the price before damage is computed again.
     ''' </summary>
     Dim koeficient As Double = 1
 
@@ -88,6 +88,12 @@ Public Class Listnate_kere_bobr
         Sazenice_volba.Items.Clear()
         Sazenice_volba.Text = ""
         Zakladni_cena.Text = 0
+        akt_cena = 0
+        Stupen_KB_volba.Text = ""
+        Srazka_KB_volba.Items.Clear()
+        Srazka_KB_volba.Text = ""
+        Puvod_dreviny_volba.Text = ""
+        Aktualni_cena_pred_poskozenim.Text = 0
 
         Vymera.Enabled = False
         Vymera_hodnota.Enabled = False
@@ -151,9 +157,11 @@ Public Class Listnate_kere_bobr
 
         Dim number As Integer
 
-        If Integer.TryParse(Vymera_hodnota.Text, number) Then
-            ' Base price = per-unit price times the area, e.g. 120 per m2 on 50 m2 gives 6,000.
-            ' TryParse also accepts zero and negatives.
+        If Integer.TryParse(Vymera_hodnota.Text, number) AndAlso number >= 0 Then
+            ' Base price = per-unit price of the seedling times the area, e.g. 120 per m2 on 50 m2
+            ' gives 6,000. Zero is the value the form itself resets the area to.
+            If Sazenice_volba.SelectedIndex = 0 Then akt_cena = cena_A
+            If Sazenice_volba.SelectedIndex = 1 Then akt_cena = cena_B
             number = akt_cena * CInt(Vymera_hodnota.Text)
             Zakladni_cena.Text = FormatNumber(Math.Round(number), 0, , , TriState.True)
         Else
@@ -208,6 +216,11 @@ Public Class Listnate_kere_bobr
         Srazka_poskozeni_volba.Items.Clear()
         Srazka_poskozeni_volba.Text = ""
         Zakladni_cena_poskozeni.Text = 0
+        MR_realna_volba.Items.Clear()
+        MR_realna_volba.Text = ""
+        Vysledna_cena_poskozeni.Text = 0
+        Aktualni_cena_po_poskozeni.Text = 0
+        koeficient = 1
         'kontrola zda existuje akt cena
         Try
             ' Integer result: the price after the KB deduction, e.g. 10,000 with 30 % gives 7,000.
@@ -324,11 +337,15 @@ Public Class Listnate_kere_bobr
         Program = Process.Start("Koeficient inflace.exe")
         If MsgBox("Máte vypočtený koeficient a chcete 'Aktuální cenu' opravit tímto koeficientem?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
-            If Double.TryParse(My.Computer.Clipboard.GetText(), koeficient) Then
+            Dim novykoeficient As Double
+            If Double.TryParse(My.Computer.Clipboard.GetText(), novykoeficient) Then
                 ' -- Pasted text can be converted to double
+                koeficient = novykoeficient
                 Aktualni_cena_pred_poskozenim.Text = FormatNumber(Math.Round(Aktualni_cena_pred_poskozenim.Text * koeficient), 0, , , TriState.True)
+                MsgBox("Cena byla upravena koeficientem: " & koeficient)
+            Else
+                MsgBox("Cena nebyla upravena!")
             End If
-            MsgBox("Cena byla upravena koeficientem: " & koeficient)
         Else
             MsgBox("Cena nebyla upravena!")
         End If
@@ -353,7 +370,6 @@ Public Class Listnate_kere_bobr
 
                 Writer.WriteLine("<!DOCTYPE html PUBLIC ""-//W3C//DTD XHTML 1.1//EN"" ""http://www.w3.org/TR/xhtml11/DTD/xhtml11.dtd"">")
                 Writer.WriteLine("<html xmlns=""http://www.w3.org/1999/xhtml"" >")
-                Writer.WriteLine("<html>")
                 Writer.WriteLine("  <head>")
                 Writer.WriteLine("    <title> PROTOKOL O CENĚ POŠKOZENÍ KEŘE / POROSTU </title>")
                 Writer.WriteLine("  </head>")
@@ -446,8 +462,9 @@ Public Class Listnate_kere_bobr
             If SaveFileDialog_Tabulka.ShowDialog = DialogResult.Cancel Then
                 MsgBox("Tabulka nebyla uložena!")
             Else
+                Dim Writer As StreamWriter = Nothing
                 Try
-                    Dim Writer As New StreamWriter(SaveFileDialog_Tabulka.FileName, False, System.Text.Encoding.Default)
+                    Writer = New StreamWriter(SaveFileDialog_Tabulka.FileName, False, System.Text.Encoding.Default)
 
                     ' Every cell, the last included, is followed by a semicolon, so each line ends
                     ' with a separator.
@@ -456,7 +473,7 @@ Public Class Listnate_kere_bobr
                     Next
                     Writer.WriteLine()
 
-                    For i As Byte = 0 To Vystup_tabulka.Items.Count - 1
+                    For i As Integer = 0 To Vystup_tabulka.Items.Count - 1
                         For j As Byte = 0 To Vystup_tabulka.Columns.Count - 1
                             Writer.Write(Vystup_tabulka.Items(i).SubItems(j).Text & ";")
                         Next
@@ -464,6 +481,7 @@ Public Class Listnate_kere_bobr
                     Next
                     Writer.Close()
                 Catch ex As Exception
+                    If Writer IsNot Nothing Then Writer.Close()
                     MsgBox("Soubor již existuje a je otevřen nebo v tabulce chybí hodnota v některém slopuci, zvolte jiné jméno resp. otevřený soubor uzavřete nebo smažte řádek kde chybí hodnota v některém sloupci a zkuste ukládání znovu.")
                 End Try
             End If

@@ -4,7 +4,13 @@ Public Class Ovocne_stromy_kere_bobr
     Dim Program As System.Diagnostics.Process
     Dim akt_cena As Integer
     ''' <summary>
-    ''' koeficient is the last inflation coefficient. It is written into the protocol and the table.
+    ''' jednotkova_cena is the price read from the table, per 1 m2 for raspberry, which the area
+    ''' multiplies.
+    ''' </summary>
+    Dim jednotkova_cena As Integer
+    ''' <summary>
+    ''' koeficient is the last inflation coefficient, 1 again once the price before damage is
+    ''' computed anew. It is written into the protocol and the table.
     ''' </summary>
     Dim koeficient As Double = 1
     ''' <summary>
@@ -220,6 +226,7 @@ Public Class Ovocne_stromy_kere_bobr
             End If
         Next
         clovek.Close()
+        jednotkova_cena = akt_cena
 
         ' Later handlers convert this formatted text back to numbers, so it must stay parseable in
         ' the current culture.
@@ -233,9 +240,10 @@ Public Class Ovocne_stromy_kere_bobr
         Puvod_dreviny_volba.Text = ""
         Aktualni_cena_pred_poskozenim.Text = 0
         Dim platna_vymera As Integer
-        If (Integer.TryParse(Me.Vymera_hodnota.Text, platna_vymera)) = True Then
-            ' The table price is per m2 here: 120 × 15 m2 gives 1 800.
-            platna_vymera = akt_cena * CInt(Vymera_hodnota.Text)
+        If (Integer.TryParse(Me.Vymera_hodnota.Text, platna_vymera)) = True AndAlso platna_vymera >= 0 Then
+            ' The table price is per m2 here: 120 × 15 m2 gives 1 800. Zero is the value the form
+            ' itself resets the area to.
+            platna_vymera = jednotkova_cena * CInt(Vymera_hodnota.Text)
             Zakladni_cena.Text = FormatNumber(platna_vymera, 0, , , TriState.True)
         Else
             MsgBox("Smíte zadávat pouze kladná celá čísla !")
@@ -248,8 +256,7 @@ Public Class Ovocne_stromy_kere_bobr
         Puvod_dreviny_volba.Text = "" 'vymaz predchozi zmeny
         Aktualni_cena_pred_poskozenim.Text = 0 'vymaz predchozi zmeny
         ' akt_cena is reloaded from the displayed base price, which already includes the area
-        ' multiplication for raspberry, so the area has to be entered before the landscape grade
-        ' is picked.
+        ' multiplication for raspberry. A later change of the area resets this step.
         akt_cena = Zakladni_cena.Text 'smaze predchozi zmeny
         Dim zacatek, delka As Byte
         ' The offered grade deductions are index 0 → 0, index 1 → 10 and 20, index 2 → 30 to 50,
@@ -295,6 +302,11 @@ Public Class Ovocne_stromy_kere_bobr
         Srazka_poskozeni_volba.Items.Clear() 'vymaz predchozi zmeny
         Srazka_poskozeni_volba.Text = "" 'vymaz predchozi zmeny
         Zakladni_cena_poskozeni.Text = 0
+        MR_realna_volba.Items.Clear() 'smazani predchozi volby
+        MR_realna_volba.Text = "" 'smazani predchozi volby
+        Vysledna_cena_poskozeni.Text = 0 'vymazani vysledne ceny
+        Aktualni_cena_po_poskozeni.Text = 0 'vymazani vysledne ceny
+        koeficient = 1 'cena se pocita znovu bez koeficientu
         Try
             Dim hh As Integer
             ' Before-damage price is the base price less the grade deduction: 10 000 with 30 %
@@ -454,18 +466,21 @@ Public Class Ovocne_stromy_kere_bobr
         Program = Process.Start("Koeficient inflace.exe")
 
         If (MsgBox("Máte vypočtený koeficient a chcete 'Aktuální cenu' opravit tímto koeficientem?", vbYesNo)) = vbYes Then
-            ' On a failed parse TryParse leaves koeficient at 0, and that value then shows in the
-            ' message, the protocol and the table.
-            If Double.TryParse(My.Computer.Clipboard.GetText, koeficient) Then
+            ' A failed parse leaves koeficient and the price as they were.
+            Dim novy_koeficient As Double
+            If Double.TryParse(My.Computer.Clipboard.GetText, novy_koeficient) Then
+                koeficient = novy_koeficient
                 ' For example, 1 400 × 1.05 gives 1 470.
                 Aktualni_cena_pred_poskozenim.Text = FormatNumber(Math.Round(Aktualni_cena_pred_poskozenim.Text * koeficient, 0), 0, , , TriState.True)
+                MsgBox("Cena byla upravena koeficientem: " & koeficient)
+            Else
+                MsgBox("Cena nebyla upravena!")
             End If
-            MsgBox("Cena byla upravena koeficientem: " & koeficient)
         Else
             MsgBox("Cena nebyla upravena!")
         End If
         'nasledne je treba zdroj ukoncit nebo vybrat volbu jine drveniny a aktualni hodnoty koeficientu a ceny se prenesou a znova nastavi
-        Program.Kill()
+        If Not Program.HasExited Then Program.Kill()
 
     End Sub
     Private Sub Ulozeni_protokolu_Click(sender As Object, e As EventArgs) Handles Ulozeni_protokolu.Click
@@ -479,7 +494,6 @@ Public Class Ovocne_stromy_kere_bobr
                 Dim outFile As New StreamWriter(SaveFileDialog_Protokol.FileName, False, System.Text.Encoding.Default)
                 outFile.WriteLine("<!DOCTYPE html PUBLIC ""-//W3C//DTD XHTML 1.1//EN"" ""http://www.w3.org/TR/xhtml11/DTD/xhtml11.dtd"">")
                 outFile.WriteLine("<html xmlns=""http://www.w3.org/1999/xhtml"" >")
-                outFile.WriteLine("<html>")
                 outFile.WriteLine("  <head>")
                 outFile.WriteLine("    <title> PROTOKOL O CENĚ POŠKOZENÍ STROMU / KEŘE </title>")
                 outFile.WriteLine("  </head>")
@@ -572,11 +586,10 @@ Public Class Ovocne_stromy_kere_bobr
             If SaveFileDialog_Tabulka.ShowDialog() = DialogResult.Cancel Then
                 MsgBox("Tabulka nebyla uložena!")
             Else
+                Dim outFile As StreamWriter = Nothing
                 Try
-                    Dim outFile As New StreamWriter(SaveFileDialog_Tabulka.FileName, False, System.Text.Encoding.Default)
-                    ' Byte counters limit the export to 256 rows and columns. More rows overflow
-                    ' and end in the Catch.
-                    Dim cx, mr, mc, rz, pz As Byte
+                    outFile = New StreamWriter(SaveFileDialog_Tabulka.FileName, False, System.Text.Encoding.Default)
+                    Dim cx, mr, mc, rz, pz As Integer
 
                     cx = Vystup_tabulka.Columns.Count - 1
                     mr = Vystup_tabulka.Items.Count - 1
@@ -593,6 +606,7 @@ Public Class Ovocne_stromy_kere_bobr
                     Next
                     outFile.Close()
                 Catch ex As Exception
+                    If outFile IsNot Nothing Then outFile.Close()
                     MsgBox("Soubor již existuje a je otevřen nebo v tabulce chybí hodnota v některém slopuci, zvolte jiné jméno resp. otevřený soubor uzavřete nebo smažte řádek kde chybí hodnota v některém sloupci a zkuste ukládání znovu.")
                 End Try
             End If
