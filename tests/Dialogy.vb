@@ -121,6 +121,12 @@ Public Module Testy
         File.Delete(soubor)
     End Function
 
+    ''' <summary>The running processes of the helper program "Koeficient inflace.exe".</summary>
+    Function Procesy_pomocnika() As Process()
+        Return Directory.GetDirectories("/proc").Where(Function(proces) File.Exists(proces & "/cmdline") AndAlso File.ReadAllText(proces & "/cmdline").Contains("Koeficient inflace.exe")).
+            Select(Function(proces) Process.GetProcessById(CInt(Path.GetFileName(proces)))).ToArray()
+    End Function
+
     ''' <summary>
     ''' Clicks "koef. inflace" twice. The first question is answered once the helper program runs:
     ''' the coefficient is left on the clipboard as the helper does, in the current culture, and the
@@ -130,7 +136,7 @@ Public Module Testy
     Function Koeficient(okno As Form, koeficient_pomocnika As Double) As String()
         Dim otazka As String = "Máte vypočtený koeficient a chcete 'Aktuální cenu' opravit tímto koeficientem?"
         Dim pomocnik As Func(Of String) = Function()
-                                              Assert.Contains(Directory.GetDirectories("/proc"), Function(proces) File.Exists(proces & "/cmdline") AndAlso File.ReadAllText(proces & "/cmdline").Contains("Koeficient inflace.exe"))
+                                              Assert.NotEmpty(Procesy_pomocnika())
                                               Clipboard.SetText(koeficient_pomocnika.ToString())
                                               Return "Yes"
                                           End Function

@@ -103,11 +103,9 @@ Public Class OvocneStromyKereTests
         Assert.Contains("Koeficient inflace/deflace: <strong>0.5<", Testy.Protokol(Okno))
         ' The user closes the helper, and the clipboard holds no number when Yes is answered.
         Dim zavreny_pomocnik As Func(Of String) = Function()
-                                                      For Each proces In Directory.GetDirectories("/proc").Where(Function(p) File.Exists(p & "/cmdline") AndAlso File.ReadAllText(p & "/cmdline").Contains("Koeficient inflace.exe"))
-                                                          Using pomocnik = Process.GetProcessById(CInt(Path.GetFileName(proces)))
-                                                              pomocnik.Kill()
-                                                              pomocnik.WaitForExit()
-                                                          End Using
+                                                      For Each pomocnik In Testy.Procesy_pomocnika()
+                                                          pomocnik.Kill()
+                                                          pomocnik.WaitForExit()
                                                       Next
                                                       Clipboard.SetText("koeficient")
                                                       Return "Yes"
