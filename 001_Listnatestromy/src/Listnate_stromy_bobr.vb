@@ -477,8 +477,6 @@ Public Class Listnate_stromy_bobr
 
         End If
 
-        Dim Aktualni_adresar1 As String
-        Aktualni_adresar1 = My.Computer.FileSystem.CurrentDirectory
         My.Computer.FileSystem.CurrentDirectory = Aktualni_adresar
 
     End Sub 'uložení protokolu
@@ -574,8 +572,6 @@ Public Class Listnate_stromy_bobr
             MsgBox("V tabulce není žádný záznam, není co ukládat!")
         End If
 
-        Dim Aktualni_adresar1 As String
-        Aktualni_adresar1 = My.Computer.FileSystem.CurrentDirectory
         My.Computer.FileSystem.CurrentDirectory = Aktualni_adresar
 
     End Sub 'uložení do CSV

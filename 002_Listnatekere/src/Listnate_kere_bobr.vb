@@ -404,7 +404,6 @@ Public Class Listnate_kere_bobr
             End Try
         End If
 
-        Dim aktualnicesta = My.Computer.FileSystem.CurrentDirectory
         My.Computer.FileSystem.CurrentDirectory = puvodnicesta
     End Sub
     'tlacitko pro vlozeni jednotlivych priprvu do tabulky
@@ -489,7 +488,6 @@ Public Class Listnate_kere_bobr
             MsgBox("V tabulce není žádný záznam, není co ukládat!")
         End If
 
-        Dim aktualnicesta = My.Computer.FileSystem.CurrentDirectory
         My.Computer.FileSystem.CurrentDirectory = puvodnicesta
     End Sub
 

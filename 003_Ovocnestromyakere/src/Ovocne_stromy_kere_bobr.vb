@@ -528,7 +528,6 @@ Public Class Ovocne_stromy_kere_bobr
                 MsgBox("Některá z položek není vyplněná nebo soubor již existuje a je otevřen. Ověřte prosím položky nebo zkuste jiné jméno souboru resp. otevřený soubor uzavřete a zkuste ukládání znovu.")
             End Try
         End If
-        Dim fullFileName = My.Computer.FileSystem.CurrentDirectory
         ' Restoring the directory keeps the relative PODRB_temp paths resolving after the save
         ' dialog has moved it.
         My.Computer.FileSystem.CurrentDirectory = adresar_prace
@@ -613,7 +612,6 @@ Public Class Ovocne_stromy_kere_bobr
         Else
             MsgBox("V tabulce není žádný záznam, není co ukládat!")
         End If
-        Dim fullFileName = My.Computer.FileSystem.CurrentDirectory
         My.Computer.FileSystem.CurrentDirectory = adresar_prace
 
     End Sub
