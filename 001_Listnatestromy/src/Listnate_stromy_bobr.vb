@@ -16,7 +16,7 @@ Public Class Listnate_stromy_bobr
     Dim cena_A As Integer, cena_B As Integer, akt_cena As Integer
     Dim koeficient As Double = 1
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Listnate_stromy_bobr_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Each line is kept whole in the hidden list, and its field 0 goes to the visible list.
         ' Both lists fill in the same order, so Drevina_volba.SelectedIndex also indexes the full
         ' line.
@@ -374,7 +374,7 @@ Public Class Listnate_stromy_bobr
 
     End Sub 'select MR reálná (%)
 
-    Private Sub Srazka_MR_volba_SelectedIndexChanged(sender As Object, e As EventArgs) Handles MR_realna_volba.SelectedIndexChanged
+    Private Sub MR_realna_volba_SelectedIndexChanged(sender As Object, e As EventArgs) Handles MR_realna_volba.SelectedIndexChanged
         ' Final damage is the primary damage less the regenerated share. For example, 420 with 60
         ' % gives 168, and the price after damage is 1400 − 168 = 1232.
         Vysledna_cena_poskozeni.Text = FormatNumber(Math.Round(CInt(Zakladni_cena_poskozeni.Text) * (1 - CInt(MR_realna_volba.Text) / 100)), 0, , , TriState.True)

@@ -9,7 +9,7 @@ Public Class Listnate_kere_bobr
     Dim koeficient As Double = 1
 
     'pri zapnuti programu
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Listnate_kere_bobr_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'nacteni informaci z namanzelnych csv zoxnam
         Dim Reader_Seznam As New StreamReader("PODRB_temp\LK\Seznam1.csv")
         Dim radka As String
@@ -320,7 +320,7 @@ Public Class Listnate_kere_bobr
         End If
     End Sub
     'srazka MR Volba
-    Private Sub Srazka_MR_volba_SelectedIndexChanged(sender As Object, e As EventArgs) Handles MR_realna_volba.SelectedIndexChanged
+    Private Sub MR_realna_volba_SelectedIndexChanged(sender As Object, e As EventArgs) Handles MR_realna_volba.SelectedIndexChanged
         ' Final damage = primary damage times (1 − real regeneration), e.g. 420 at 60 % gives 168,
         ' and the price after damage is 1,400 − 168 = 1,232.
         Vysledna_cena_poskozeni.Text = FormatNumber(Math.Round(CInt(Zakladni_cena_poskozeni.Text) * (1 - (CInt(MR_realna_volba.Text) / 100))), 0, , , TriState.True)

@@ -19,7 +19,7 @@ Public Class Ovocne_stromy_kere_bobr
     ''' </summary>
     Dim vyber As Char
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Ovocne_stromy_kere_bobr_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' The path is relative to the current directory. Hidden item N holds the whole line of
         ' visible item N, and later code relies on both lists keeping the same order.
@@ -451,7 +451,7 @@ Public Class Ovocne_stromy_kere_bobr
     End Sub
 
 
-    Private Sub Srazka_MR_volba_SelectedIndexChanged(sender As Object, e As EventArgs) Handles MR_realna_volba.SelectedIndexChanged
+    Private Sub MR_realna_volba_SelectedIndexChanged(sender As Object, e As EventArgs) Handles MR_realna_volba.SelectedIndexChanged
         ' Final damage is primary damage reduced by real regeneration, so 560 at 30 % gives 392.
         ' The after price is 1 400 − 392 = 1 008.
         Vysledna_cena_poskozeni.Text = FormatNumber(Math.Round(CInt(Zakladni_cena_poskozeni.Text) * (1 - (CInt(MR_realna_volba.Text) / 100))), 0, , , TriState.True)
