@@ -160,7 +160,7 @@ Public Class Listnate_stromy_bobr
         If Sazenice_volba.SelectedIndex = 0 Then akt_cena = cena_A
         If Sazenice_volba.SelectedIndex = 1 Then akt_cena = cena_B
 
-        Zakladni_cena.Text = FormatNumber(Math.Round(CDec(akt_cena)), 0, , , TriState.True)
+        Zakladni_cena.Text = FormatNumber(Math.Round(akt_cena), 0, , , TriState.True)
 
     End Sub 'select sazenice
 
@@ -179,8 +179,8 @@ Public Class Listnate_stromy_bobr
         ' 100.
         Select Case Stupen_KB_volba.SelectedIndex
             Case 0
-                i = CByte(0)
-                j = CByte(0)
+                i = 0
+                j = 0
             Case 1
                 i = 1
                 j = 2
@@ -236,7 +236,7 @@ Public Class Listnate_stromy_bobr
             sum1 = CInt(akt_cena * (1 - (CInt(Srazka_KB_volba.Text) / 100)))
 
             If Puvod_dreviny_volba.SelectedIndex = 1 Then 'výsadba
-                Aktualni_cena_pred_poskozenim.Text = FormatNumber(Math.Round(CDec(sum1)), 0, , , TriState.True)
+                Aktualni_cena_pred_poskozenim.Text = FormatNumber(Math.Round(sum1), 0, , , TriState.True)
             End If
 
             If Puvod_dreviny_volba.SelectedIndex = 0 Then 'spontánní
@@ -260,7 +260,7 @@ Public Class Listnate_stromy_bobr
                         sum1 = CInt(sum1 * 0.02)
                 End Select
 
-                Aktualni_cena_pred_poskozenim.Text = FormatNumber(Math.Round(CDec(sum1)), 0, , , TriState.True)
+                Aktualni_cena_pred_poskozenim.Text = FormatNumber(Math.Round(sum1), 0, , , TriState.True)
             End If
 
         Catch
@@ -281,8 +281,8 @@ Public Class Listnate_stromy_bobr
         ' the price before damage.
         Select Case Klasifikace_poskozeni_volba.SelectedIndex
             Case 0
-                i = CByte(0)
-                j = CByte(0)
+                i = 0
+                j = 0
             Case 1
                 i = 1
                 j = 2
@@ -290,8 +290,8 @@ Public Class Listnate_stromy_bobr
                 i = 3
                 j = 5
             Case 3
-                i = CByte(0)
-                j = CByte(0)
+                i = 0
+                j = 0
                 MsgBox("Jde o totální poškození, jehož výše se rovná aktuální ceně dřeviny před poškozením!")
                 Srazka_poskozeni_volba.Text = 100
                 MR_realna_volba.Items.Clear()
@@ -300,8 +300,8 @@ Public Class Listnate_stromy_bobr
                 Vysledna_cena_poskozeni.Text = Zakladni_cena_poskozeni.Text
                 Aktualni_cena_po_poskozeni.Text = 0
             Case 4
-                i = CByte(0)
-                j = CByte(0)
+                i = 0
+                j = 0
                 MsgBox("Jde o totální poškození, jehož výše se rovná aktuální ceně dřeviny před poškozením!")
                 Srazka_poskozeni_volba.Text = 100
                 MR_realna_volba.Items.Clear()
@@ -356,14 +356,14 @@ Public Class Listnate_stromy_bobr
             ' medium gives 30 to 50 %, and low gives 0 to 20 %.
             Select Case MR_druhu.Text
                 Case "vysoká"
-                    i = CByte(6)
-                    j = CByte(10)
+                    i = 6
+                    j = 10
                 Case "střední"
-                    i = CByte(3)
-                    j = CByte(5)
+                    i = 3
+                    j = 5
                 Case "nízká"
-                    i = CByte(0)
-                    j = CByte(2)
+                    i = 0
+                    j = 2
             End Select
 
             For k As Byte = i To j
@@ -378,7 +378,7 @@ Public Class Listnate_stromy_bobr
         ' Final damage is the primary damage less the regenerated share. For example, 420 with 60
         ' % gives 168, and the price after damage is 1400 − 168 = 1232.
         Vysledna_cena_poskozeni.Text = FormatNumber(Math.Round(CInt(Zakladni_cena_poskozeni.Text) * (1 - CInt(MR_realna_volba.Text) / 100)), 0, , , TriState.True)
-        Aktualni_cena_po_poskozeni.Text = FormatNumber(Math.Round(CDec(CInt(Aktualni_cena_pred_poskozenim.Text) - CInt(Vysledna_cena_poskozeni.Text))), 0, , , TriState.True)
+        Aktualni_cena_po_poskozeni.Text = FormatNumber(Math.Round(CInt(Aktualni_cena_pred_poskozenim.Text) - CInt(Vysledna_cena_poskozeni.Text)), 0, , , TriState.True)
     End Sub 'koncovka predchoziho select indexu
 
     Private Sub Koef_vypocet_Click(sender As Object, e As EventArgs) Handles Koef_vypocet.Click
@@ -545,7 +545,7 @@ Public Class Listnate_stromy_bobr
 
                     ' Every field, including the last, is followed by ";", and the header row
                     ' comes first.
-                    For i As Byte = 0 To CByte(Vystup_tabulka.Columns.Count - 1)
+                    For i As Byte = 0 To Vystup_tabulka.Columns.Count - 1
                         Zalohovaci_soubor2.Write(Vystup_tabulka.Columns(i).Text & ";")
                     Next
 
@@ -553,7 +553,7 @@ Public Class Listnate_stromy_bobr
 
                     For j As Integer = 0 To Vystup_tabulka.Items.Count - 1
 
-                        For k As Byte = 0 To CByte(Vystup_tabulka.Columns.Count - 1)
+                        For k As Byte = 0 To Vystup_tabulka.Columns.Count - 1
                             Zalohovaci_soubor2.Write(Vystup_tabulka.Items(j).SubItems(k).Text & ";")
                         Next
 
