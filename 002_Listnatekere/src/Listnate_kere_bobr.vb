@@ -10,7 +10,7 @@ Public Class Listnate_kere_bobr
 
     'pri zapnuti programu
     Private Sub Listnate_kere_bobr_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        'nacteni informaci z namanzelnych csv zoxnam
+        'nacteni informaci ze seznamu v csv
         Dim Reader_Seznam As New StreamReader("PODRB_temp\LK\Seznam1.csv")
         Dim radka As String
 
@@ -35,7 +35,7 @@ Public Class Listnate_kere_bobr
         ' "1" selects the Seznam and Tab files for single shrubs, "2" those for stands.
         Dim vstup As Char = "1"
         If Porost.Checked Then vstup = "2"
-        'nacteni informaci z namanzelnych csv zoxnam
+        'nacteni informaci ze seznamu v csv
         Dim Reader_Seznam As New StreamReader("PODRB_temp\LK\Seznam" & vstup & ".csv")
         Dim radka As String
 
@@ -99,17 +99,17 @@ Public Class Listnate_kere_bobr
         Vymera_hodnota.Enabled = False
         Vymera_hodnota.Text = 0
 
-        'nacteni informaci z namanzelnych csv zoxnam
+        'nacteni informaci z tabulky cen v csv
         Dim vstup As Char = "1"
         If Porost.Checked Then vstup = "2"
-        Dim Reader_Seznam As New StreamReader("PODRB_temp\LK\Tab" & vstup & ".csv")
+        Dim Reader_Tab As New StreamReader("PODRB_temp\LK\Tab" & vstup & ".csv")
         Dim Vstupy() As String = {}
 
         ' Each category in Tab takes two rows, one per seedling size, in the same order as in
         ' Seznam. Reading stops at the second row of the chosen category, e.g. category index 2
         ' reads rows 0 to 5 and uses rows 4 and 5.
         For i As Byte = 0 To ((Drevina_volba.SelectedIndex + 1) * 2) - 1
-            Vstupy = Reader_Seznam.ReadLine.Split(";")
+            Vstupy = Reader_Tab.ReadLine.Split(";")
             If i = Drevina_volba.SelectedIndex * 2 Then
                 Sazenice_volba.Items.Add(Vstupy(1))
                 ' Column 1 holds the seedling label and prices start at column 2, so age index 0
@@ -121,7 +121,7 @@ Public Class Listnate_kere_bobr
                 cena_B = Vstupy(Vek_dreviny_volba.SelectedIndex + 2)
             End If
         Next
-        Reader_Seznam.Close()
+        Reader_Tab.Close()
         ' The genetic regeneration rate is always set to high here.
         MR_druhu.Text = "vysoká"
     End Sub
@@ -155,15 +155,14 @@ Public Class Listnate_kere_bobr
         Puvod_dreviny_volba.Text = ""
         Aktualni_cena_pred_poskozenim.Text = 0
 
-        Dim number As Integer
+        Dim vymera As Integer
 
-        If Integer.TryParse(Vymera_hodnota.Text, number) AndAlso number >= 0 Then
+        If Integer.TryParse(Vymera_hodnota.Text, vymera) AndAlso vymera >= 0 Then
             ' Base price = per-unit price of the seedling times the area, e.g. 120 per m2 on 50 m2
             ' gives 6,000. Zero is the value the form itself resets the area to.
             If Sazenice_volba.SelectedIndex = 0 Then akt_cena = cena_A
             If Sazenice_volba.SelectedIndex = 1 Then akt_cena = cena_B
-            number = akt_cena * CInt(Vymera_hodnota.Text)
-            Zakladni_cena.Text = FormatNumber(Math.Round(number), 0, , , TriState.True)
+            Zakladni_cena.Text = FormatNumber(Math.Round(akt_cena * vymera), 0, , , TriState.True)
         Else
             MsgBox("Smíte zadávat pouze kladná celá čísla !")
         End If
@@ -180,25 +179,25 @@ Public Class Listnate_kere_bobr
 
         ' KB grade sets the range of deductions in tens: grade 1 is 0 (plus 5), grade 2 is 10-20,
         ' grade 3 is 30-50, grade 4 is 60-80, grade 5 is 90-100.
-        Dim A, B As Byte
+        Dim zacatek, konec As Byte
         Select Case Stupen_KB_volba.SelectedIndex
             Case 0
-                A = 0
-                B = 0
+                zacatek = 0
+                konec = 0
             Case 1
-                A = 1
-                B = 2
+                zacatek = 1
+                konec = 2
             Case 2
-                A = 3
-                B = 5
+                zacatek = 3
+                konec = 5
             Case 3
-                A = 6
-                B = 8
+                zacatek = 6
+                konec = 8
             Case 4
-                A = 9
-                B = 10
+                zacatek = 9
+                konec = 10
         End Select
-        For i As Byte = A To B
+        For i As Byte = zacatek To konec
             Srazka_KB_volba.Items.Add(i * 10)
         Next
         If Stupen_KB_volba.SelectedIndex = 0 Then
@@ -259,29 +258,29 @@ Public Class Listnate_kere_bobr
         Srazka_poskozeni_volba.Text = ""
         Zakladni_cena_poskozeni.Text = 0
 
-        Dim A, B As Byte
+        Dim zacatek, konec As Byte
         Select Case Klasifikace_poskozeni_volba.SelectedIndex
             Case 0
-                A = 0
-                B = 0
+                zacatek = 0
+                konec = 0
             Case 1
-                A = 1
-                B = 2
+                zacatek = 1
+                konec = 2
             Case 2
-                A = 3
-                B = 5
+                zacatek = 3
+                konec = 5
             Case 3
-                A = 6
-                B = 8
+                zacatek = 6
+                konec = 8
             Case 4
-                A = 9
-                B = 10
+                zacatek = 9
+                konec = 10
         End Select
-        For i As Byte = A To B
+        For i As Byte = zacatek To konec
 
             Try
                 ' Text was cleared above, so the comparison cannot convert and the Catch adds the
-                ' same value. Either way each step from A to B is added.
+                ' same value. Either way each step from zacatek to konec is added.
                 If Srazka_poskozeni_volba.Text <> 100 Then
                     Srazka_poskozeni_volba.Items.Add(i * 10)
                 End If
@@ -410,45 +409,44 @@ Public Class Listnate_kere_bobr
     Private Sub Vlozeni_tabulka_Click(sender As Object, e As EventArgs) Handles Vlozeni_tabulka.Click
         ' Sub-items must follow the column order set in the designer, 17 values with the inflation
         ' coefficient ninth.
-        Dim Z As New ListViewItem()
+        Dim Vystup_tabulka_radek As New ListViewItem()
 
-        Z.Text = Drevina_volba.Text
-        Z.SubItems.Add(Vek_dreviny_volba.Text)
-        Z.SubItems.Add(Sazenice_volba.Text)
-        Z.SubItems.Add(Vymera_hodnota.Text)
-        Z.SubItems.Add(CInt(Zakladni_cena.Text))
-        Z.SubItems.Add(Stupen_KB_volba.Text)
-        Z.SubItems.Add(Srazka_KB_volba.Text)
-        Z.SubItems.Add(Puvod_dreviny_volba.Text)
-        Z.SubItems.Add(koeficient)
-        Z.SubItems.Add(CInt(Aktualni_cena_pred_poskozenim.Text))
-        Z.SubItems.Add(Klasifikace_poskozeni_volba.Text)
-        Z.SubItems.Add(Srazka_poskozeni_volba.Text)
-        Z.SubItems.Add(CInt(Zakladni_cena_poskozeni.Text))
-        Z.SubItems.Add(MR_druhu.Text)
-        Z.SubItems.Add(MR_realna_volba.Text)
-        Z.SubItems.Add(CInt(Vysledna_cena_poskozeni.Text))
-        Z.SubItems.Add(CInt(Aktualni_cena_po_poskozeni.Text))
+        Vystup_tabulka_radek.Text = Drevina_volba.Text
+        Vystup_tabulka_radek.SubItems.Add(Vek_dreviny_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(Sazenice_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(Vymera_hodnota.Text)
+        Vystup_tabulka_radek.SubItems.Add(CInt(Zakladni_cena.Text))
+        Vystup_tabulka_radek.SubItems.Add(Stupen_KB_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(Srazka_KB_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(Puvod_dreviny_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(koeficient)
+        Vystup_tabulka_radek.SubItems.Add(CInt(Aktualni_cena_pred_poskozenim.Text))
+        Vystup_tabulka_radek.SubItems.Add(Klasifikace_poskozeni_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(Srazka_poskozeni_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(CInt(Zakladni_cena_poskozeni.Text))
+        Vystup_tabulka_radek.SubItems.Add(MR_druhu.Text)
+        Vystup_tabulka_radek.SubItems.Add(MR_realna_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(CInt(Vysledna_cena_poskozeni.Text))
+        Vystup_tabulka_radek.SubItems.Add(CInt(Aktualni_cena_po_poskozeni.Text))
 
-        Vystup_tabulka.Items.Add(Z)
+        Vystup_tabulka.Items.Add(Vystup_tabulka_radek)
 
     End Sub
     'metoda k vymazani radku tabulky
     Private Sub Vymazani_tabulka_Click(sender As Object, e As EventArgs) Handles Vymazani_tabulka.Click
         ' Counts removed rows. It is set to 1 for an empty table so that only the empty-table
         ' message shows.
-        Dim propad As Byte = 0
+        Dim Pocet_vymazaneho As Byte = 0
         If Vystup_tabulka.Items.Count > 0 Then
-            Dim v As ListView.SelectedListViewItemCollection = Vystup_tabulka.SelectedItems
-            For Each V_Z As ListViewItem In v
-                V_Z.Remove()
-                propad += 1
+            For Each item As ListViewItem In Vystup_tabulka.SelectedItems
+                item.Remove()
+                Pocet_vymazaneho += 1
             Next
         Else
             MsgBox("V tabulce není žádný vložený řádek!")
-            propad = 1
+            Pocet_vymazaneho = 1
         End If
-        If propad = 0 Then
+        If Pocet_vymazaneho = 0 Then
             MsgBox("Nebyl vybrán žádný řádek (klikněte prosím do řádku, který chcete smazat).")
         End If
     End Sub
