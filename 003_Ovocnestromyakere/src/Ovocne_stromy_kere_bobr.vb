@@ -60,11 +60,11 @@ Public Class Ovocne_stromy_kere_bobr
 
         ' Fields 1 to 4 hold the planting forms, and "0" marks a form that does not exist. A line
         ' with fewer than five fields throws.
-        Dim znamka As Byte = 1
+        Dim pole As Byte = 1
         Do
-            If slova(znamka) <> "0" Then Sazenice_volba.Items.Add(slova(znamka))
-            znamka += 1
-        Loop Until znamka > 4
+            If slova(pole) <> "0" Then Sazenice_volba.Items.Add(slova(pole))
+            pole += 1
+        Loop Until pole > 4
 
 
         Help_Label.Visible = True
@@ -75,7 +75,7 @@ Public Class Ovocne_stromy_kere_bobr
     End Sub
 
     Private Sub Sazenice_volba_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Sazenice_volba.SelectedIndexChanged
-        Dim zacatek, delka As Byte
+        Dim posledni As Byte
         Vek_dreviny_volba.Items.Clear()
         Vek_dreviny_volba.Text = "" 'smazani hodnot v dalsich volbach a nastaveni
         If Drevina_volba.Text = "Maliník (Rubus) - 1 m2" Then
@@ -83,27 +83,24 @@ Public Class Ovocne_stromy_kere_bobr
             Vymera.Enabled = True
             Vymera_hodnota.Enabled = True
         End If
-        ' zacatek is the last index offered from skupina. PK gives all 12 groups, "4" to "61-80".
-        ' keř gives "2", "3", "4", "5+", and with zacatek 1 only "2" and "3+". vyber picks the
+        ' posledni is the last index offered from skupina. PK gives all 12 groups, "4" to "61-80".
+        ' keř gives "2", "3", "4", "5+", and with posledni 1 only "2" and "3+". vyber picks the
         ' Seznam and Tab files, and PK and VK share table 1.
         Dim skupina() As String = {"4", "5", "6", "7", "8", "9", "10-15", "16-20", "21-30", "31-40", "41-60", "61-80"}
         Select Case Sazenice_volba.Text
             Case "PK"
-                zacatek = 11
-                delka = 1
+                posledni = 11
                 vyber = "1"
             Case "VK"
-                zacatek = 11
-                delka = 1
+                posledni = 11
                 vyber = "1"
             Case "ČK"
-                zacatek = 10
-                delka = 2
+                posledni = 10
                 vyber = "2"
                 ' The hard-coded SelectedIndex values depend on the row order in Seznam0.csv. Here
-                ' zacatek 9 offers ten age groups instead of eleven.
+                ' posledni 9 offers ten age groups instead of eleven.
                 If Drevina_volba.SelectedIndex = 4 Or Drevina_volba.SelectedIndex = 8 Then
-                    zacatek = 9
+                    posledni = 9
                 End If
                 skupina(0) = "3(4)"
                 skupina(1) = "4(5)"
@@ -112,11 +109,10 @@ Public Class Ovocne_stromy_kere_bobr
                 skupina(4) = "7(8)"
                 skupina(5) = "8(9)"
             Case "Z"
-                zacatek = 9
-                delka = 3
+                posledni = 9
                 vyber = "3"
                 If Drevina_volba.SelectedIndex = 1 Or Drevina_volba.SelectedIndex = 4 Or Drevina_volba.SelectedIndex = 8 Then
-                    zacatek = 8
+                    posledni = 8
                 End If
                 skupina(0) = "2(3)"
                 skupina(1) = "3(4)"
@@ -125,20 +121,18 @@ Public Class Ovocne_stromy_kere_bobr
                 skupina(4) = "6(7)"
                 skupina(5) = "7(8)"
             Case "keř"
-                zacatek = 3
-                delka = 5
+                posledni = 3
                 vyber = "4"
                 skupina(0) = "2"
                 skupina(1) = "3"
                 skupina(2) = "4"
                 skupina(3) = "5+"
                 If Drevina_volba.SelectedIndex = 3 Then
-                    zacatek = 1
+                    posledni = 1
                     skupina(1) = "3+"
                 End If
             Case "stromek"
-                zacatek = 3
-                delka = 5
+                posledni = 3
                 vyber = "4"
                 skupina(0) = "2"
                 skupina(1) = "3"
@@ -147,16 +141,16 @@ Public Class Ovocne_stromy_kere_bobr
         End Select
 
         'naplneni:
-        Dim knih As Byte = 0
+        Dim vek As Byte = 0
         Do
-            Vek_dreviny_volba.Items.Add(skupina(knih))
-            knih += 1
-        Loop Until knih > zacatek
+            Vek_dreviny_volba.Items.Add(skupina(vek))
+            vek += 1
+        Loop Until vek > posledni
 
     End Sub
 
     Private Sub Vek_dreviny_volba_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Vek_dreviny_volba.SelectedIndexChanged
-        Dim jaklasifik, mrd As Byte
+        Dim radek_dreviny, cislo_radku As Byte
         Zakladni_cena.Text = 0
         Stupen_KB_volba.Text = ""
         Srazka_KB_volba.Items.Clear()
@@ -164,37 +158,36 @@ Public Class Ovocne_stromy_kere_bobr
         Puvod_dreviny_volba.Text = ""
         Aktualni_cena_pred_poskozenim.Text = 0
         'Výběr z věkový skupin podle řádku:
-        Dim spravna() As String = {}
-        ' jaklasifik ends as the 1-based line number of the last line whose first field equals the
-        ' species name. mrd is a Byte, so a file longer than 255 lines overflows.
-        Dim vsechno As StreamReader = New StreamReader("PODRB_temp\OSK\Seznam" & vyber & ".csv")
-        Do While vsechno.EndOfStream = False
-            spravna = vsechno.ReadLine().Split(";")
-            mrd += 1
-            If spravna(0) = Drevina_volba.Text Then
-                jaklasifik = mrd
+        Dim polozky() As String = {}
+        ' radek_dreviny ends as the 1-based line number of the last line whose first field equals
+        ' the species name. cislo_radku is a Byte, so a file longer than 255 lines overflows.
+        Dim Reader_Seznam As StreamReader = New StreamReader("PODRB_temp\OSK\Seznam" & vyber & ".csv")
+        Do While Reader_Seznam.EndOfStream = False
+            polozky = Reader_Seznam.ReadLine().Split(";")
+            cislo_radku += 1
+            If polozky(0) = Drevina_volba.Text Then
+                radek_dreviny = cislo_radku
             End If
             ' Both Ribes forms share one name, so the form picks the row instead: keř is row 1 and
             ' stromek is row 2, wherever the name appears in the file.
-            If spravna(0) = Drevina_volba.Text And spravna(0) = "Rybíz, angrešt (Ribes)" Then
-                If Sazenice_volba.Text = "keř" Then jaklasifik = 1
-                If Sazenice_volba.Text = "stromek" Then jaklasifik = 2
+            If polozky(0) = Drevina_volba.Text And polozky(0) = "Rybíz, angrešt (Ribes)" Then
+                If Sazenice_volba.Text = "keř" Then radek_dreviny = 1
+                If Sazenice_volba.Text = "stromek" Then radek_dreviny = 2
             End If
-        Loop  'tohle končí cyklus a ukládá mrd
-        vsechno.Close()
+        Loop  'tohle končí cyklus a ukládá cislo_radku
+        Reader_Seznam.Close()
 
 
-        Dim clovek As StreamReader = New StreamReader("PODRB_temp\OSK\Tab" & vyber & ".csv")
-        Dim sada(), odpoved As String
-        Dim jaklasifik1 As Byte = jaklasifik * 2
-        sada = {}
+        Dim Reader_Tab As StreamReader = New StreamReader("PODRB_temp\OSK\Tab" & vyber & ".csv")
+        Dim hodnoty(), radek As String
+        hodnoty = {}
 
-        For mrd = 1 To jaklasifik1
-            odpoved = clovek.ReadLine()
-            sada = odpoved.Split(";")
+        For cislo_radku = 1 To radek_dreviny * 2
+            radek = Reader_Tab.ReadLine()
+            hodnoty = radek.Split(";")
 
-            If mrd = jaklasifik * 2 Then
-                Select Case CChar(sada(0))
+            If cislo_radku = radek_dreviny * 2 Then
+                Select Case CChar(hodnoty(0))
                     Case "S"c
                         MR_druhu.Text = "střední"
                     Case "N"c
@@ -203,9 +196,9 @@ Public Class Ovocne_stromy_kere_bobr
                         MR_druhu.Text = "vysoká"
                 End Select
 
-                If sada(1) <> "0" Then
-                    Dim alt_mr As String = sada(1)
-                    Select Case sada(1)
+                If hodnoty(1) <> "0" Then
+                    Dim alt_mr As String = hodnoty(1)
+                    Select Case hodnoty(1)
                         Case "V"
                             alt_mr = "vysoká"
                         Case "S"
@@ -220,12 +213,12 @@ Public Class Ovocne_stromy_kere_bobr
                         MsgBox("Použije se alternativní MR (míra rgenerace): " & MR_druhu.Text)
                     End If
                 End If
-                ' Prices start at field 3, so the third age group (index 2) reads sada(5). A
+                ' Prices start at field 3, so the third age group (index 2) reads hodnoty(5). A
                 ' non-numeric field throws when converted to Integer.
-                akt_cena = sada(Vek_dreviny_volba.SelectedIndex + 3)
+                akt_cena = hodnoty(Vek_dreviny_volba.SelectedIndex + 3)
             End If
         Next
-        clovek.Close()
+        Reader_Tab.Close()
         jednotkova_cena = akt_cena
 
         ' Later handlers convert this formatted text back to numbers, so it must stay parseable in
@@ -258,34 +251,34 @@ Public Class Ovocne_stromy_kere_bobr
         ' akt_cena is reloaded from the displayed base price, which already includes the area
         ' multiplication for raspberry. A later change of the area resets this step.
         akt_cena = Zakladni_cena.Text 'smaze predchozi zmeny
-        Dim zacatek, delka As Byte
+        Dim zacatek, konec As Byte
         ' The offered grade deductions are index 0 → 0, index 1 → 10 and 20, index 2 → 30 to 50,
         ' index 3 → 60 to 80, and index 4 → 90 and 100 %.
         Select Case Stupen_KB_volba.SelectedIndex
             Case 0
                 zacatek = 0
-                delka = 0
+                konec = 0
             Case 1
                 zacatek = 1
-                delka = 2
+                konec = 2
             Case 2
                 zacatek = 3
-                delka = 5
+                konec = 5
             Case 3
                 zacatek = 6
-                delka = 8
+                konec = 8
             Case 4
                 zacatek = 9
-                delka = 10
+                konec = 10
         End Select
 
         'naplneni:
-        Dim jaklasifik As Byte
-        jaklasifik = zacatek
+        Dim desitka As Byte
+        desitka = zacatek
         Do
-            Srazka_KB_volba.Items.Add(jaklasifik * 10)
-            jaklasifik += 1
-        Loop Until jaklasifik > delka
+            Srazka_KB_volba.Items.Add(desitka * 10)
+            desitka += 1
+        Loop Until desitka > konec
         If Stupen_KB_volba.SelectedIndex = 0 Then
             Srazka_KB_volba.Items.Add(5) '5% srazka navic, jde o velmi vysokou bonitu a dosadnok nejnizši srazku 10%
         End If
@@ -308,13 +301,13 @@ Public Class Ovocne_stromy_kere_bobr
         Aktualni_cena_po_poskozeni.Text = 0 'vymazani vysledne ceny
         koeficient = 1 'cena se pocita znovu bez koeficientu
         Try
-            Dim hh As Integer
+            Dim vyslednacena As Integer
             ' Before-damage price is the base price less the grade deduction: 10 000 with 30 %
             ' gives 7 000. An empty deduction makes CInt throw, which ends in the Catch below.
-            hh = akt_cena * (1 - (CInt(Srazka_KB_volba.Text) / 100))
+            vyslednacena = akt_cena * (1 - (CInt(Srazka_KB_volba.Text) / 100))
 
             If Puvod_dreviny_volba.SelectedIndex = 1 Then 'ano, průběžná - tj. aktuální cena tj. ta po aplikaci bonitní srážky
-                Aktualni_cena_pred_poskozenim.Text = FormatNumber(hh, 0, , , TriState.True)
+                Aktualni_cena_pred_poskozenim.Text = FormatNumber(vyslednacena, 0, , , TriState.True)
             End If
 
             ' A spontaneous origin is scaled again by the grade factor: 7 000 at grade index 2
@@ -322,17 +315,17 @@ Public Class Ovocne_stromy_kere_bobr
             If Puvod_dreviny_volba.SelectedIndex = 0 Then
                 Select Case Stupen_KB_volba.SelectedIndex
                     Case 0
-                        hh = hh * 0.5
+                        vyslednacena = vyslednacena * 0.5
                     Case 1
-                        hh = hh * 0.3
+                        vyslednacena = vyslednacena * 0.3
                     Case 2
-                        hh = hh * 0.2
+                        vyslednacena = vyslednacena * 0.2
                     Case 3
-                        hh = hh * 0.1
+                        vyslednacena = vyslednacena * 0.1
                     Case 4
-                        hh = hh * 0.02
+                        vyslednacena = vyslednacena * 0.02
                 End Select
-                Aktualni_cena_pred_poskozenim.Text = FormatNumber(hh, 0, , , TriState.True)
+                Aktualni_cena_pred_poskozenim.Text = FormatNumber(vyslednacena, 0, , , TriState.True)
             End If
 
         Catch
@@ -346,20 +339,20 @@ Public Class Ovocne_stromy_kere_bobr
         Srazka_poskozeni_volba.Text = "" 'vymaz predchozi zmeny
         Zakladni_cena_poskozeni.Text = 0
 
-        Dim zacatek, delka As Byte
+        Dim zacatek, konec As Byte
         Select Case Klasifikace_poskozeni_volba.SelectedIndex
             Case 0
                 zacatek = 0
-                delka = 0
+                konec = 0
             Case 1
                 zacatek = 1
-                delka = 2
+                konec = 2
             Case 2
                 zacatek = 3
-                delka = 5
+                konec = 5
             Case 3
                 zacatek = 6
-                delka = 8
+                konec = 8
                 ' Ribes shrubs and raspberry skip total damage and get the 60–80 % list like the
                 ' other species.
                 If Not ((Drevina_volba.Text = "Rybíz, angrešt (Ribes)" And Sazenice_volba.Text = "keř") Or (Drevina_volba.Text = "Maliník (Rubus) - 1 m2")) Then
@@ -374,7 +367,7 @@ Public Class Ovocne_stromy_kere_bobr
             Case 4
 
                 zacatek = 9
-                delka = 10
+                konec = 10
                 If Not ((Drevina_volba.Text = "Rybíz, angrešt (Ribes)" And Sazenice_volba.Text = "keř") Or (Drevina_volba.Text = "Maliník (Rubus) - 1 m2")) Then
                     MsgBox("Jde o totální poškození, jehož výše se rovná aktuální ceně dřeviny před poškozením!")
                     Srazka_poskozeni_volba.Text = 100 'poskozeni 100 %
@@ -389,21 +382,21 @@ Public Class Ovocne_stromy_kere_bobr
         ' for these classes.
         If Drevina_volba.Text = "Rybíz, angrešt (Ribes)" And Sazenice_volba.Text = "stromek" And (Klasifikace_poskozeni_volba.SelectedIndex = 0 Or Klasifikace_poskozeni_volba.SelectedIndex = 1 Or Klasifikace_poskozeni_volba.SelectedIndex = 2) Then MR_druhu.Text = "nízká" 'oprava, protsoe test pro automaticke stromky opraveny na 3 pro volby 0, 1 , 2 to se zde physicky vypne a nastavi v parametrech poskozeni na nizkou
         'naplneni:
-        Dim jaklasifik As Byte
-        jaklasifik = zacatek
+        Dim desitka As Byte
+        desitka = zacatek
         Do
             Try
                 ' Comparing the text with a number throws when the text is empty, and the Catch
                 ' then adds the item anyway. The list stays empty only after the total-damage
                 ' branch has set the text to 100.
                 If Srazka_poskozeni_volba.Text <> 100 Then 'pokud to je totalni vyrubu tak uz se nezobrazi ani jako moznost ale if na tohle jsem nenasel
-                    Srazka_poskozeni_volba.Items.Add(jaklasifik * 10)
+                    Srazka_poskozeni_volba.Items.Add(desitka * 10)
                 End If
             Catch
-                Srazka_poskozeni_volba.Items.Add(jaklasifik * 10)
+                Srazka_poskozeni_volba.Items.Add(desitka * 10)
             End Try
-            jaklasifik += 1
-        Loop Until jaklasifik > delka
+            desitka += 1
+        Loop Until desitka > konec
         If Klasifikace_poskozeni_volba.SelectedIndex = 0 Then
             Srazka_poskozeni_volba.Items.Add(5) ' 5% srazka jako mimina lustivost je jen zatim § na krajine posmak neco málo pr totálních vyrubech lesa
         End If
@@ -426,26 +419,26 @@ Public Class Ovocne_stromy_kere_bobr
         If Srazka_poskozeni_volba.Text > 0 Then
             ' Primary damage is the before price times the deduction, so 1 400 at 40 % gives 560.
             Zakladni_cena_poskozeni.Text = FormatNumber(Math.Round(CInt(Aktualni_cena_pred_poskozenim.Text) * (CInt(Srazka_poskozeni_volba.Text) / 100)), 0, , , TriState.True)
-            Dim jaklasifik As Byte
-            Dim zacatek, delka As Byte
+            Dim desitka As Byte
+            Dim zacatek, konec As Byte
             ' The regeneration ranges are vysoká 60–100, střední 30–50 and nízká 0–20 %. Any other
             ' text offers only 0.
             Select Case MR_druhu.Text
                 Case "vysoká"
                     zacatek = 6
-                    delka = 10
+                    konec = 10
                 Case "střední"
                     zacatek = 3
-                    delka = 5
+                    konec = 5
                 Case "nízká"
                     zacatek = 0
-                    delka = 2
+                    konec = 2
             End Select
-            jaklasifik = zacatek
+            desitka = zacatek
             Do
-                MR_realna_volba.Items.Add(jaklasifik * 10)
-                jaklasifik += 1
-            Loop Until jaklasifik > delka
+                MR_realna_volba.Items.Add(desitka * 10)
+                desitka += 1
+            Loop Until desitka > konec
 
         End If
     End Sub
