@@ -233,11 +233,10 @@ Public Class Ovocne_stromy_kere_bobr
         Puvod_dreviny_volba.Text = ""
         Aktualni_cena_pred_poskozenim.Text = 0
         Dim platna_vymera As Integer
-        If (Integer.TryParse(Me.Vymera_hodnota.Text, platna_vymera)) = True AndAlso platna_vymera >= 0 Then
+        If Integer.TryParse(Vymera_hodnota.Text, platna_vymera) AndAlso platna_vymera >= 0 Then
             ' The table price is per m2 here: 120 × 15 m2 gives 1 800. Zero is the value the form
             ' itself resets the area to.
-            platna_vymera = jednotkova_cena * CInt(Vymera_hodnota.Text)
-            Zakladni_cena.Text = FormatNumber(platna_vymera, 0, , , TriState.True)
+            Zakladni_cena.Text = FormatNumber(jednotkova_cena * platna_vymera, 0, , , TriState.True)
         Else
             MsgBox("Smíte zadávat pouze kladná celá čísla !")
         End If
@@ -527,47 +526,47 @@ Public Class Ovocne_stromy_kere_bobr
     End Sub
 
     Private Sub Vlozeni_tabulka_Click(sender As Object, e As EventArgs) Handles Vlozeni_tabulka.Click
-        Dim vyzatek As New ListViewItem
+        Dim Vystup_tabulka_radek As New ListViewItem
 
-        vyzatek.Text = Drevina_volba.Text
-        vyzatek.SubItems.Add(Vek_dreviny_volba.Text)
-        vyzatek.SubItems.Add(Sazenice_volba.Text)
-        vyzatek.SubItems.Add(Vymera_hodnota.Text)
+        Vystup_tabulka_radek.Text = Drevina_volba.Text
+        Vystup_tabulka_radek.SubItems.Add(Vek_dreviny_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(Sazenice_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(Vymera_hodnota.Text)
         ' CInt throws on an empty or non-numeric price, and nothing here catches it.
-        vyzatek.SubItems.Add(CInt(Zakladni_cena.Text))
-        vyzatek.SubItems.Add(Stupen_KB_volba.Text)
-        vyzatek.SubItems.Add(Srazka_KB_volba.Text)
-        vyzatek.SubItems.Add(Puvod_dreviny_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(CInt(Zakladni_cena.Text))
+        Vystup_tabulka_radek.SubItems.Add(Stupen_KB_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(Srazka_KB_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(Puvod_dreviny_volba.Text)
         ' The subitem order must match the 17 designer columns, because the CSV export reads
         ' SubItems by column index.
-        vyzatek.SubItems.Add(koeficient)
-        vyzatek.SubItems.Add(CInt(Aktualni_cena_pred_poskozenim.Text))
-        vyzatek.SubItems.Add(Klasifikace_poskozeni_volba.Text)
-        vyzatek.SubItems.Add(Srazka_poskozeni_volba.Text)
-        vyzatek.SubItems.Add(CInt(Zakladni_cena_poskozeni.Text))
-        vyzatek.SubItems.Add(MR_druhu.Text)
-        vyzatek.SubItems.Add(MR_realna_volba.Text)
-        vyzatek.SubItems.Add(CInt(Vysledna_cena_poskozeni.Text))
-        vyzatek.SubItems.Add(CInt(Aktualni_cena_po_poskozeni.Text))
+        Vystup_tabulka_radek.SubItems.Add(koeficient)
+        Vystup_tabulka_radek.SubItems.Add(CInt(Aktualni_cena_pred_poskozenim.Text))
+        Vystup_tabulka_radek.SubItems.Add(Klasifikace_poskozeni_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(Srazka_poskozeni_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(CInt(Zakladni_cena_poskozeni.Text))
+        Vystup_tabulka_radek.SubItems.Add(MR_druhu.Text)
+        Vystup_tabulka_radek.SubItems.Add(MR_realna_volba.Text)
+        Vystup_tabulka_radek.SubItems.Add(CInt(Vysledna_cena_poskozeni.Text))
+        Vystup_tabulka_radek.SubItems.Add(CInt(Aktualni_cena_po_poskozeni.Text))
 
-        Vystup_tabulka.Items.Add(vyzatek)
+        Vystup_tabulka.Items.Add(Vystup_tabulka_radek)
 
     End Sub
 
     Private Sub Vymazani_tabulka_Click(sender As Object, e As EventArgs) Handles Vymazani_tabulka.Click
-        ' cx counts removed rows. Setting it to 1 on an empty list stops the second message.
-        Dim cx As Byte = 0
+        ' Pocet_vymazaneho counts removed rows. Setting it to 1 on an empty list stops the second
+        ' message.
+        Dim Pocet_vymazaneho As Byte = 0
         If Vystup_tabulka.Items.Count > 0 Then
-            Dim selitem As ListView.SelectedListViewItemCollection = Vystup_tabulka.SelectedItems
-            For Each item As ListViewItem In selitem
+            For Each item As ListViewItem In Vystup_tabulka.SelectedItems
                 item.Remove()
-                cx += 1
+                Pocet_vymazaneho += 1
             Next
         Else
             MsgBox("V tabulce není žádný vložený řádek!")
-            cx = 1
+            Pocet_vymazaneho = 1
         End If
-        If cx = 0 Then
+        If Pocet_vymazaneho = 0 Then
             MsgBox("Nebyl vybrán žádný řádek (klikněte prosím do řádku, který chcete smazat).")
         End If
     End Sub
@@ -581,18 +580,18 @@ Public Class Ovocne_stromy_kere_bobr
                 Dim outFile As StreamWriter = Nothing
                 Try
                     outFile = New StreamWriter(SaveFileDialog_Tabulka.FileName, False, System.Text.Encoding.Default)
-                    Dim cx, mr, mc, rz, pz As Integer
+                    Dim posledni_sloupec, posledni_radek, radek, sloupec As Integer
 
-                    cx = Vystup_tabulka.Columns.Count - 1
-                    mr = Vystup_tabulka.Items.Count - 1
-                    For rz = 0 To cx
+                    posledni_sloupec = Vystup_tabulka.Columns.Count - 1
+                    posledni_radek = Vystup_tabulka.Items.Count - 1
+                    For sloupec = 0 To posledni_sloupec
                         ' Every cell is written with a trailing ";", the last one included.
-                        outFile.Write(Vystup_tabulka.Columns(rz).Text + ";")
+                        outFile.Write(Vystup_tabulka.Columns(sloupec).Text + ";")
                     Next
                     outFile.WriteLine()
-                    For mc = 0 To mr
-                        For pz = 0 To cx
-                            outFile.Write(Vystup_tabulka.Items(mc).SubItems(pz).Text + ";")
+                    For radek = 0 To posledni_radek
+                        For sloupec = 0 To posledni_sloupec
+                            outFile.Write(Vystup_tabulka.Items(radek).SubItems(sloupec).Text + ";")
                         Next
                         outFile.WriteLine()
                     Next
