@@ -431,7 +431,7 @@ Public Class Listnate_stromy_bobr
                 Zalohovaci_soubor1.WriteLine("<!DOCTYPE html PUBLIC ""-//W3C//DTD XHTML 1.1//EN"" ""http://www.w3.org/TR/xhtml11/DTD/xhtml11.dtd"">") 'typ doc
                 Zalohovaci_soubor1.WriteLine("<html xmlns=""http://www.w3.org/1999/xhtml"" >")
 
-                Zalohovaci_soubor1.WriteLine("  <head>") '2
+                Zalohovaci_soubor1.WriteLine("  <head>")
                 Zalohovaci_soubor1.WriteLine("    <title> PROTOKOL O CENĚ POŠKOZENÍ STROMU </title>")
                 Zalohovaci_soubor1.WriteLine("  </head>")
 

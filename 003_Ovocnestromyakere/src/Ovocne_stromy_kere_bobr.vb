@@ -249,7 +249,7 @@ Public Class Ovocne_stromy_kere_bobr
         Aktualni_cena_pred_poskozenim.Text = 0 'vymaz predchozi zmeny
         ' akt_cena is reloaded from the displayed base price, which already includes the area
         ' multiplication for raspberry. A later change of the area resets this step.
-        akt_cena = Zakladni_cena.Text 'smaze predchozi zmeny
+        akt_cena = Zakladni_cena.Text
         Dim zacatek, konec As Byte
         ' The offered grade deductions are index 0 → 0, index 1 → 10 and 20, index 2 → 30 to 50,
         ' index 3 → 60 to 80, and index 4 → 90 and 100 %.
@@ -279,7 +279,7 @@ Public Class Ovocne_stromy_kere_bobr
             desitka += 1
         Loop Until desitka > konec
         If Stupen_KB_volba.SelectedIndex = 0 Then
-            Srazka_KB_volba.Items.Add(5) '5% srazka navic, jde o velmi vysokou bonitu a dosadnok nejnizši srazku 10%
+            Srazka_KB_volba.Items.Add(5) '5% srazka navic, jde o velmi vysokou bonitu
         End If
     End Sub
 
@@ -379,7 +379,7 @@ Public Class Ovocne_stromy_kere_bobr
         End Select
         ' This overrides the MR loaded from the table, so only 0–20 % real regeneration is offered
         ' for these classes.
-        If Drevina_volba.Text = "Rybíz, angrešt (Ribes)" And Sazenice_volba.Text = "stromek" And (Klasifikace_poskozeni_volba.SelectedIndex = 0 Or Klasifikace_poskozeni_volba.SelectedIndex = 1 Or Klasifikace_poskozeni_volba.SelectedIndex = 2) Then MR_druhu.Text = "nízká" 'oprava, protsoe test pro automaticke stromky opraveny na 3 pro volby 0, 1 , 2 to se zde physicky vypne a nastavi v parametrech poskozeni na nizkou
+        If Drevina_volba.Text = "Rybíz, angrešt (Ribes)" And Sazenice_volba.Text = "stromek" And (Klasifikace_poskozeni_volba.SelectedIndex = 0 Or Klasifikace_poskozeni_volba.SelectedIndex = 1 Or Klasifikace_poskozeni_volba.SelectedIndex = 2) Then MR_druhu.Text = "nízká"
         'naplneni:
         Dim desitka As Byte
         desitka = zacatek
@@ -397,7 +397,7 @@ Public Class Ovocne_stromy_kere_bobr
             desitka += 1
         Loop Until desitka > konec
         If Klasifikace_poskozeni_volba.SelectedIndex = 0 Then
-            Srazka_poskozeni_volba.Items.Add(5) ' 5% srazka jako mimina lustivost je jen zatim § na krajine posmak neco málo pr totálních vyrubech lesa
+            Srazka_poskozeni_volba.Items.Add(5)
         End If
 
     End Sub
